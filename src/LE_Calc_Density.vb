@@ -1,5 +1,5 @@
 ''' <summary>
-''' Density for one condition, computed once per condition and cached in Results.Density_R. Later
+''' Density for one condition, computed once per condition and cached in Results(c).Density. Later
 ''' instances for the same condition only read the cache.
 ''' </summary>
 Public Class LE_Calc_Density
@@ -37,7 +37,7 @@ Public Class LE_Calc_Density
 
             ' Zero marks a slot as not yet computed. A density that ends up 0 after an error or an
             ' invalid result is therefore recomputed by every new instance for that condition.
-            If .Density_R(m_Condition) = 0 Then
+            If .Flowing(m_Condition).Density = 0 Then
 
                 Calculate_Density()
 
@@ -47,7 +47,7 @@ Public Class LE_Calc_Density
                     m_Density = 0
                 End If
 
-                .Density_R(m_Condition) = m_Density
+                .Flowing(m_Condition).Density = m_Density
 
             End If
 
@@ -69,7 +69,7 @@ Public Class LE_Calc_Density
 
                 ' Returns the cached per-condition value, not m_Density, so it also serves
                 ' densities computed by earlier instances.
-                Return .Density_R(m_Condition)
+                Return .Flowing(m_Condition).Density
 
             End With
 
@@ -695,7 +695,7 @@ Public Class LE_Calc_Density
                 End If
 
                 totalp = ConvertPSIAtoSelectedUnits(totalp)
-                Results.SteamR4Pressure_R(m_Condition) = totalp
+                Results(m_Condition).SteamR4Pressure = totalp
 
             End If
 
@@ -706,7 +706,7 @@ Public Class LE_Calc_Density
                 temp = Steam.R4BackCalcTemperature
 
                 temp = ConvertKtoSelectedUnits(temp)
-                Results.SteamR4Temperature_R(m_Condition) = temp
+                Results(m_Condition).SteamR4Temperature = temp
 
             End If
 

@@ -181,8 +181,8 @@ Public Class LE_Calc_Kp
                 ' instance holds.
                 Dim N As Single = New LE_Calc_N(Condition.Norm).N
                 Dim Df As Single = New LE_Calc_Df_Pipe(Condition.Norm).Df
-                Dim Y As Single = (New LE_Calc_Y(Condition.Norm))(0)
-                Dim C As Single = (New LE_Calc_C(Condition.Norm))(0)
+                Dim Y As Single = (New LE_Calc_Y(Condition.Norm)).Y(0)
+                Dim C As Single = (New LE_Calc_C(Condition.Norm)).C(0)
                 Dim DensityFactor As Single = New LE_Calc_DensityFactor(Condition.Norm).DensityFactor
 
                 m_Kp = C / (N * (Df ^ 2) * Y * DensityFactor)
@@ -212,8 +212,8 @@ Public Class LE_Calc_Kp
                 Dim N As Single = New LE_Calc_N(Condition.Norm).N
                 Dim Df As Single = New LE_Calc_Df_Pipe(Condition.Norm).Df
 
-                Dim Y As Single = (New LE_Calc_Y(Condition.Norm))(m_Betaf)
-                Dim C As Single = (New LE_Calc_C(Condition.Norm))(0)
+                Dim Y As Single = (New LE_Calc_Y(Condition.Norm)).Y(m_Betaf)
+                Dim C As Single = (New LE_Calc_C(Condition.Norm)).C(0)
                 Dim DensityFactor As Single = New LE_Calc_DensityFactor(Condition.Norm).DensityFactor
 
                 m_Kp = C / (N * (Df ^ 2) * Y * DensityFactor)

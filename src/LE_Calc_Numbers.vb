@@ -44,7 +44,7 @@ Public Class LE_Calc_N
                 If DEBUGFLAG Then Results.DebugAddEqOrder("N New" & vbTab & CInt(m_Condition))
                 ' A stored N of 0 means not yet calculated, so a condition whose N works out to
                 ' exactly 0 is recalculated on every construction.
-                If Results.Condition(m_Condition).N = 0 Then
+                If Results(m_Condition).N = 0 Then
                     Calculate_N()
                     Results(m_Condition).N = m_N
                 End If
@@ -62,7 +62,7 @@ Public Class LE_Calc_N
                 If DEBUGFLAG Then Results.DebugAddEqOrder("N PROPERTY")
                 ' Past the call limit Value keeps its default, so the property returns 0 rather
                 ' than the cached N.
-                Value = Results.Condition(m_Condition).N
+                Value = Results(m_Condition).N
             End If
             Return Value
         End Get
@@ -300,7 +300,7 @@ Public Class LE_Calc_Nr
             If Results.CallTotal <= Results.CallTotalLimit Then
 
                 If DEBUGFLAG Then Results.DebugAddEqOrder("Nr New" & vbTab & CInt(m_Condition))
-                If Results.Condition(m_Condition).Nr = 0 Then
+                If Results(m_Condition).Nr = 0 Then
                     Calculate_Nr()
                     Results(m_Condition).Nr = m_Nr
                 End If
@@ -317,7 +317,7 @@ Public Class LE_Calc_Nr
             If Results.CallTotal <= Results.CallTotalLimit Then
                 If DEBUGFLAG Then Results.DebugAddEqOrder("Nr PROPERTY")
                 ' Past the call limit this returns 0 rather than the cached Nr.
-                Value = Results.Condition(m_Condition).Nr
+                Value = Results(m_Condition).Nr
             End If
             Return Value
         End Get
@@ -469,7 +469,7 @@ Public Class LE_Calc_Pr
             If Results.CallTotal <= Results.CallTotalLimit Then
 
                 If DEBUGFLAG Then Results.DebugAddEqOrder("Pr New" & vbTab & CInt(m_Condition))
-                If Results.Condition(m_Condition).Pr = 0 Then
+                If Results(m_Condition).Pr = 0 Then
                     Calculate_Pr()
                     Results(m_Condition).Pr = m_Pr
                 End If
@@ -486,7 +486,7 @@ Public Class LE_Calc_Pr
             If Results.CallTotal <= Results.CallTotalLimit Then
                 If DEBUGFLAG Then Results.DebugAddEqOrder("Pr PROPERTY")
                 ' Past the call limit this returns 0 rather than the cached Pr.
-                Value = Results.Condition(m_Condition).Pr
+                Value = Results(m_Condition).Pr
             End If
             Return Value
         End Get

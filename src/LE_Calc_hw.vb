@@ -161,8 +161,8 @@ Public Class LE_Calc_hw
                 _tempMax = _C * Sqrt(_hwMax)
         End Select
 
-        'Compare our input flow to the Actual MaxFlow
-        If Flow > _tempMax Then
+        'Compare our input flow to the Actual MaxFlow (only liquids have a max DP; gas and steam are checked above for sonic flow)
+        If FormVariables.FluidMedium = "Liquid" AndAlso Flow > _tempMax Then
 
             'Set the Error Flags on a case by case basis with FLOW
 
@@ -315,7 +315,7 @@ Public Class LE_Calc_hw
             If FormVariables.CalcType() = "Venturi Exact Sizing" And (m_Condition = Condition.Min Or m_Condition = Condition.Max) Then
                 Kp = Results.KpFinal
             Else
-                Kp = New LE_Calc_Kp(m_Condition).Kp
+                Kp = New LE_Calc_Kp(m_Condition).Kp(0)
             End If
 
             Df_Pipe = New LE_Calc_Df_Pipe(m_Condition).Df

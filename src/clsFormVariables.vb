@@ -10,10 +10,10 @@ Public Class clsFormVariables
     Public FluidType As String
     Public FluidName As String
 
-    Public MeterType As String
-    Public MeterSeries As String
+    Public Property MeterType As String
+    Public Property MeterSeries As String
     Public MeterBeta As String
-    Public MeterSensorSize As String
+    Public Property MeterSensorSize As String
     Public MeterSupport As String
     Public MeterBetaCustom As String
 

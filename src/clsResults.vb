@@ -33,6 +33,11 @@ Public Class clsResults
             End Select
         End Set
     End Property
+    Public ReadOnly Property Item(ByVal FlowCondition As modPublic.Condition) As clsResultsEachCondition
+        Get
+            Return Flowing(FlowCondition)
+        End Get
+    End Property
     ''' <summary>
     ''' Setting the lists to Nothing lets the Add helpers start again at index 0; CallTotalLimit
     ''' keeps its value.

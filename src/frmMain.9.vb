@@ -217,7 +217,7 @@ Partial Public Class frmMain
         If cboMeterType.Text <> "" Then 'make sure the entire dropdown exists before clearing materials list
             cboPipeMaterial.Items.Clear()
             cboPrimaryMaterial.Items.Clear()
-            PipeMats = DB.PipeTable.Item(cboMeterShape.Text)
+            PipeMats = DB.PipeTable(cboMeterShape.Text)
             cboPipeMaterial.Items.AddRange(PipeMats)
             PrimaryMats = DB.PipeTable.GetPrimaryMaterialList(cboMeterShape.Text)
             cboPrimaryMaterial.Items.AddRange(PrimaryMats)
@@ -325,7 +325,7 @@ Partial Public Class frmMain
             End If
 
             ' ReportsFilePath must end in a separator for this name to join correctly.
-            saveFileSource = ReportsFilePath + "temp.pdf"
+            saveFileSource = ReportsFilePath + "Temp.pdf"
 
             If System.IO.File.Exists(saveFileSource) Then
                 ' Overwrites an existing file of the same name without asking.

@@ -454,17 +454,17 @@ ErrHandler:
                     ' A liquid below its vapour pressure is flagged as Error50. This is skipped
                     ' for custom fluid properties.
                     If ConvertToPSIA(FormVariables.PressureMin) < PVpsi Then
-                        Results.MinCond.Error50 = True
+                        Results(Condition.Min).Error50 = True
                         Return True
                     End If
                 Case Condition.Norm
                     If ConvertToPSIA(FormVariables.PressureNorm) < PVpsi Then
-                        Results.NormCond.Error50 = True
+                        Results(Condition.Norm).Error50 = True
                         Return True
                     End If
                 Case Condition.Max
                     If ConvertToPSIA(FormVariables.PressureMax) < PVpsi Then
-                        Results.MaxCond.Error50 = True
+                        Results(Condition.Max).Error50 = True
                         Return True
                     End If
             End Select
@@ -481,17 +481,17 @@ ErrHandler:
             Select Case FlowCondition
                 Case Condition.Min
                     If ConvertToR(FormVariables.TemperatureMin) < Tmelt Then
-                        Results.MinCond.Error51 = True
+                        Results(Condition.Min).Error51 = True
                         Return True
                     End If
                 Case Condition.Norm
                     If ConvertToR(FormVariables.TemperatureNorm) < Tmelt Then
-                        Results.NormCond.Error51 = True
+                        Results(Condition.Norm).Error51 = True
                         Return True
                     End If
                 Case Condition.Max
                     If ConvertToR(FormVariables.TemperatureMax) < Tmelt Then
-                        Results.MaxCond.Error51 = True
+                        Results(Condition.Max).Error51 = True
                         Return True
                     End If
             End Select
@@ -501,17 +501,17 @@ ErrHandler:
                 Select Case FlowCondition
                     Case Condition.Min
                         If ConvertToPSIA(FormVariables.PressureMin) > PVpsi Then
-                            Results.MinCond.Error54 = True
+                            Results(Condition.Min).Error54 = True
                             Return True
                         End If
                     Case Condition.Norm
                         If ConvertToPSIA(FormVariables.PressureNorm) > PVpsi Then
-                            Results.NormCond.Error54 = True
+                            Results(Condition.Norm).Error54 = True
                             Return True
                         End If
                     Case Condition.Max
                         If ConvertToPSIA(FormVariables.PressureMax) > PVpsi Then
-                            Results.MaxCond.Error54 = True
+                            Results(Condition.Max).Error54 = True
                             Return True
                         End If
                 End Select
