@@ -25,9 +25,9 @@ Public Class LE_Calc_Y
                 ' Recursese error - do nothing
             Else
                 If DEBUGFLAG Then Results.DebugAddEqOrder("Y New" & vbTab & CInt(m_Condition))
-                ' Y and r are written only when the Z flag is set, so results already present
-                ' for this condition are kept.
-                If Results(m_Condition).Z Then
+                ' Y and r are written only while Y is 0 (not yet computed), so results already
+                ' present for this condition are kept.
+                If Results(m_Condition).Y = 0 Then
                     Calculate_Y()
                     Results(m_Condition).Y = m_Y
                     Results(m_Condition).r = m_r
