@@ -73,6 +73,13 @@ Friend Module AppUnderTest
     End Function
 
     ''' <summary>
+    ''' Reads a private field of a form.
+    ''' </summary>
+    Public Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    ''' <summary>
     ''' Selects a combo item by its text, as a user picking it from the list.
     ''' </summary>
     Public Sub Pick(ByVal combo As ComboBox, ByVal text As String)
