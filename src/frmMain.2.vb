@@ -114,7 +114,6 @@ Partial Public Class frmMain
         My.Settings.ViscosityUnit = cboUnitsViscosity.SelectedIndex
         My.Settings.PressureUnit = cboUnitsPressure.SelectedIndex
 
-        Application.DoEvents()
         Application.Exit()
 
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class frmMain
 
         ' Both lists are emptied before refilling, so a shape not matched below leaves both lists
         ' empty.
-        If cboMeterShape.Text <> s And FormVariables.MeterType <> "Coin Segmented Wedge" Then
+        If cboMeterShape.Text <> s And cboMeterType.Text <> "Coin Segmented Wedge" Then
             cboMeterBeta.Items.Clear()
             cboMeterSize.Items.Clear()
 

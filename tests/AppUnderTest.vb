@@ -56,6 +56,17 @@ Friend Module AppUnderTest
     End Function
 
     ''' <summary>
+    ''' Closes the main form as the user does and starts it again. frmMain does not dispose its
+    ''' components, so the closed form's timer is stopped first: in the program the process ends.
+    ''' </summary>
+    Public Function Restart() As frmMain
+        Dim f = Main()
+        f.Timer1.Enabled = False
+        f.Close()
+        Return Main()
+    End Function
+
+    ''' <summary>
     ''' Runs the timer routine as Timer1 does: UI update, ReadForm, Calculate, display and report.
     ''' </summary>
     Public Sub Tick(Optional ByVal count As Integer = 3)

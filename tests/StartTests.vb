@@ -3,7 +3,7 @@ Public Class StartTests
     <Fact>
     Public Sub StartLoadsTheDataAndFillsTheLists()
         OnUi(Sub()
-                 Dim f = Main()
+                 Dim f = Restart()
                  Assert.Contains("Database Version", f.ToolStripStatusLabel1.Text)
                  Assert.Equal(9, f.cboUnitsFlow.SelectedIndex)
                  Assert.True(f.cboUnitsPressure.Items.Count > 0 AndAlso f.cboUnitsDP.Items.Count > 0)

@@ -40,6 +40,7 @@ Public Class UserJobsTests
                  Pick(f.cboUnitsDP, "mbar")
                  Pick(f.cboUnitsDensity, "kg/m3")
                  Pick(f.cboUnitsViscosity, "Pa-s")
+                 f.Timer1.Enabled = False
                  f.Close()
                  ' The application framework saves the settings on shutdown.
                  Global.RenteRen.My.MySettings.Default.Save()
