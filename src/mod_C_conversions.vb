@@ -17,14 +17,10 @@ Public Module mod_C_conversions
         Next
     End Function
     Public Function C3() As Single
-        For i As Integer = 0 To DB.DPpressureParameters.GetUpperBound(0)
-            If FormVariables.UnitsDP = DB.DPpressureParameters(i).Units Then Return DB.DPpressureParameters(i).C3
-        Next
+        Return ConvertDPtoInOfH2O(1)
     End Function
     Public Function C4() As Single
-        For i As Integer = 0 To DB.DensityParameters.GetUpperBound(0)
-            If FormVariables.UnitsDensity = DB.DensityParameters(i).Units Then Return DB.DensityParameters(i).C4
-        Next
+        Return ConvertDensityToLbmFt3(1)
     End Function
     Public Function C5() As Single
         For i As Integer = 0 To DB.PressureParameters.GetUpperBound(0)
