@@ -3,6 +3,7 @@ Public Class StartTests
     <Fact>
     Public Sub StartLoadsTheDataAndFillsTheLists()
         OnUi(Sub()
+                 Main().cboFluidMedium.SelectedIndex = 0
                  Dim f = Restart()
                  Assert.Contains("Database Version", f.ToolStripStatusLabel1.Text)
                  Assert.Equal(9, f.cboUnitsFlow.SelectedIndex)
