@@ -82,7 +82,7 @@ Public Class ReportTests
 
     ''' <summary>
     ''' A job of each kind, with Quote, Work and Tag filled; "gas" also has an Other pipe material,
-    ''' other DPs and a Z method that differs from the default.
+    ''' other DPs and a Z method (Redlich-Kwong) that differs from the default.
     ''' </summary>
     Private Shared Sub Setup(ByVal kind As String)
         Dim f = Main()
@@ -99,7 +99,7 @@ Public Class ReportTests
                 f.OtherMaterialPipe.txtDescription.Text = "Monel 400" : f.OtherMaterialPipe.txtThermalExpansion.Text = "7.7"
                 Conditions("CFM", {"3000", "6000", "9000"}, {"100", "100", "100"}, {"70", "70", "70"})
                 Pick(f.cboBase, "Standard")
-                CType(GetType(frmMain).GetField("frmZCalcMethod", Hidden).GetValue(f), frmZcalculationMethod).rdoEsmaeilzadeh_Roshanfekr.Checked = True
+                CType(GetType(frmMain).GetField("frmZCalcMethod", Hidden).GetValue(f), frmZcalculationMethod).rdoRedlich_Kwong.Checked = True
                 Dim o = Global.RenteRen.My.MyProject.Forms.frmOtherDP
                 o.txtDP1.Text = "10" : o.txtDP2.Text = "20" : o.txtDP3.Text = "40" : o.rdoMax.Checked = True : o.chkDisplayInPDF.Checked = True
             Case "customSG"
@@ -212,8 +212,7 @@ Public Class ReportTests
                                     Import(report)
                                     Assert.Equal("", Differ(saved, FormVariables))
                                     Assert.Equal(dp, f.txtDPnorm.Text)
-                                    ' A 4.x report's Z method reads back as Esmaeilzadeh-Roshanfekr, the one the gas job uses.
-                                    If kind = "gas" Then Assert.Equal(Z_CalcMethod.Esmaeilzadeh_Roshanfekr, FormVariables.ZcalcMethod)
+                                    If kind = "gas" Then Assert.Equal(Z_CalcMethod.Redlich_Kwong, FormVariables.ZcalcMethod)
                                 End Sub)
                  Assert.Equal(1, said.Count)
              End Sub)
@@ -282,9 +281,7 @@ Public Class ReportTests
                                       f.BarButtonReturnToCalculator.PerformClick()
                                       Import(ReportsFilePath & "Temp.pdf")
                                       Assert.Equal("", Differ(saved, f.PDFvalues, extra))
-                                      ' The report holds the method; a 4.x report reads back as Esmaeilzadeh-Roshanfekr.
-                                      Assert.Equal(CInt(saved.ZcalcMethod).ToString, Field(ReportsFilePath & "Temp.pdf", "ZCalculationType"))
-                                      Assert.Equal(Z_CalcMethod.Esmaeilzadeh_Roshanfekr, f.PDFvalues.ZcalcMethod)
+                                      Assert.Equal(saved.ZcalcMethod, f.PDFvalues.ZcalcMethod)
                                       ' Check4PDFread has no step for chkOtherDPcalc.
                                       If kind <> "otherDP" Then Assert.Equal("", Differ(saved, FormVariables, extra))
                                   End Sub))
