@@ -64,8 +64,9 @@ Namespace Global.Kjs.AppLife.Update.Controller
             End Set
         End Property
 
-        ''' <summary>Does nothing: there is no update to show.</summary>
+        ''' <summary>Says that no update was found, naming the version the controller holds.</summary>
         Public Sub ShowDetailsPopup()
+            MsgBox("No update was found." & vbNewLine & "Installed version: " & UpdateController.Version.ToString, MsgBoxStyle.Information, "Update")
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

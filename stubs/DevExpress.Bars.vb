@@ -145,17 +145,31 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
-        Public Sub PerformClick()
+        Public Overridable Sub PerformClick()
             RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
         End Sub
     End Class
 
-    ''' <summary>A drop-down control opens nothing here; a click only raises ItemClick.</summary>
+    ''' <summary>
+    ''' A button that acts as the drop-down of a gallery shows the gallery under itself when clicked;
+    ''' any other click raises ItemClick.
+    ''' </summary>
     Public Class BarButtonItem
         Inherits BarItem
         Public Property ActAsDropDown As Boolean
         Public Property ButtonStyle As BarButtonStyle
         Public Property DropDownControl As Object
+
+        Public Overrides Sub PerformClick()
+            Dim Gallery As GalleryDropDown = TryCast(DropDownControl, GalleryDropDown)
+            If Not ActAsDropDown OrElse Gallery Is Nothing Then
+                MyBase.PerformClick()
+            ElseIf Link Is Nothing OrElse Link.Owner Is Nothing Then
+                Gallery.ShowPopup(Cursor.Position)
+            Else
+                Gallery.ShowPopup(Link.Owner.PointToScreen(New Point(Link.Bounds.Left, Link.Bounds.Bottom)))
+            End If
+        End Sub
     End Class
 
     Public Class BarCheckItem
@@ -420,15 +434,39 @@ Namespace DevExpress.XtraBars.Ribbon
         Public Property UseMaxItemWidth As DefaultBoolean
     End Class
 
-    ''' <summary>Holds the skin groups; it is never shown, so CloseUp is never raised.</summary>
+    ''' <summary>
+    ''' Holds the skin groups and shows their visible items as a plain list. Picking one sets the
+    ''' skin name; the list then closes and CloseUp is raised. Nothing is repainted.
+    ''' </summary>
     Public Class GalleryDropDown
         Inherits Component
         Implements ISupportInitialize
+
+        ''' <summary>The list now shown, or last shown.</summary>
+        Friend ReadOnly Menu As New ContextMenuStrip
 
         Public Event CloseUp As EventHandler
 
         Public Sub New(ByVal container As IContainer)
             container.Add(Me)
+            ' A pick closes the list before its Click runs, so the pick raises CloseUp itself.
+            AddHandler Menu.Closed, Sub(s, e) If e.CloseReason <> ToolStripDropDownCloseReason.ItemClicked Then RaiseEvent CloseUp(Me, EventArgs.Empty)
+        End Sub
+
+        Public Sub ShowPopup(ByVal Point As Point)
+            Menu.Items.Clear()
+            For Each Group As GalleryItemGroup In Gallery.Groups
+                For Each Item As GalleryItem In Group.Items
+                    Dim Skin As String = Item.Caption
+                    If Item.Visible Then Menu.Items.Add(Skin, Nothing, Sub() Pick(Skin))
+                Next
+            Next
+            Menu.Show(Point)
+        End Sub
+
+        Private Sub Pick(ByVal Skin As String)
+            DevExpress.LookAndFeel.UserLookAndFeel.Default.SetSkinStyle(Skin)
+            RaiseEvent CloseUp(Me, EventArgs.Empty)
         End Sub
 
         Public ReadOnly Property Gallery As New InDropDownGallery

@@ -1,5 +1,5 @@
 ''' <summary>
-''' New, the settings kept between runs, and the key filter of the numeric boxes.
+''' New, the settings kept between runs, the skin, and the key filter of the numeric boxes.
 ''' </summary>
 Public Class UserJobsTests
 
@@ -51,6 +51,19 @@ Public Class UserJobsTests
                  For Each c In {g.cboFluidMedium, g.cboUnitsPressure, g.cboUnitsTemperature, g.cboUnitsDP, g.cboUnitsDensity, g.cboUnitsViscosity}
                      c.SelectedIndex = 0
                  Next
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SkinListsTheStandardSkinsAndStoresThePick()
+        OnUi(Sub()
+                 Dim f = Main(), list = f.GalleryDropDown1.Menu
+                 f.BarButtonItem1.PerformClick()
+                 Assert.True(list.Visible)
+                 Assert.Equal({"Office 2016 Colorful", "Office 2016 Dark", "Office 2013"}, list.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                 list.Items(1).PerformClick()
+                 Assert.False(list.Visible)
+                 Assert.Equal("Office 2016 Dark", Global.RenteRen.My.MySettings.Default.ActiveSkin)
              End Sub)
     End Sub
 
