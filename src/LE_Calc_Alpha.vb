@@ -42,6 +42,7 @@ Public Class LE_Calc_Alpha
             If Results(m_Condition).AlphaPipe = 0 Then
                 Calculate_Alpha()
                 Results(m_Condition).AlphaPipe = m_AlphaPipe
+                Return m_AlphaPipe
             Else
                 Return Results(m_Condition).AlphaPipe
             End If
@@ -55,6 +56,7 @@ Public Class LE_Calc_Alpha
             If Results(m_Condition).AlphaPrimary = 0 Then
                 Calculate_Alpha()
                 Results(m_Condition).AlphaPrimary = m_AlphaPrimary
+                Return m_AlphaPrimary
             Else
                 Return Results(m_Condition).AlphaPrimary
             End If

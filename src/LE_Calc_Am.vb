@@ -88,7 +88,7 @@ Public Class LE_Calc_Am
 
                 ' The bracket is 0 at Rwf = 0 and rises to pi at Rwf = 1. At Rwf = 0.5 the second
                 ' term vanishes, leaving Acos(0) = pi/2.
-                m_Am = (Df_Pipe ^ 2 * C6_Sq / 144) * (Math.Acos(1 - 2 * Rwf) - 2 * (1 - 2 * Rwf) * Math.Sqrt(Rwf - Rwf ^ 2))
+                m_Am = (Df_Pipe ^ 2 * C6_Sq / 144 / 4) * (Math.Acos(1 - 2 * Rwf) - 2 * (1 - 2 * Rwf) * Math.Sqrt(Rwf - Rwf ^ 2))
 
                 If DEBUGFLAG Then Results.DebugListAdd("Am", "3.7.3", m_Condition, "Am Coin", CStr(m_Am))
                 If DEBUGFLAG Then Results.DebugListAdd("Am", "3.7.3", m_Condition, "Df_Pipe", CStr(Df_Pipe))

@@ -76,8 +76,8 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 						End If
 
 					Case "(V-20)" ' Venturi betas
-						m_Beta = DB.BetaTable(DB.BetaTable.GetUpperBound(0)).v20 'just default so its has something to show
 						If Not DB.BetaTable Is Nothing Then
+							m_Beta = DB.BetaTable(DB.BetaTable.GetUpperBound(0)).v20 'just default so its has something to show
 							For n As Integer = 0 To DB.BetaTable.GetUpperBound(0)
 								If FormVariables.PipeNominalSize = DB.BetaTable(n).Size Then
 									m_Beta = DB.BetaTable(n).v20
@@ -87,8 +87,8 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 						End If
 
 					Case "(V-38)" ' Venturi betas
-						m_Beta = DB.BetaTable(DB.BetaTable.GetUpperBound(0)).v38 'just default so its has something to show
 						If Not DB.BetaTable Is Nothing Then
+							m_Beta = DB.BetaTable(DB.BetaTable.GetUpperBound(0)).v38 'just default so its has something to show
 							For n As Integer = 0 To DB.BetaTable.GetUpperBound(0)
 								If FormVariables.PipeNominalSize = DB.BetaTable(n).Size Then
 									m_Beta = DB.BetaTable(n).v38
@@ -97,8 +97,8 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 							Next
 						End If
 					Case "(V-65)" ' Venturi betas
-						m_Beta = DB.BetaTable(DB.BetaTable.GetUpperBound(0)).v65 'just default so its has something to show
 						If Not DB.BetaTable Is Nothing Then
+							m_Beta = DB.BetaTable(DB.BetaTable.GetUpperBound(0)).v65 'just default so its has something to show
 							For n As Integer = 0 To DB.BetaTable.GetUpperBound(0)
 								If FormVariables.PipeNominalSize = DB.BetaTable(n).Size Then
 									m_Beta = DB.BetaTable(n).v65

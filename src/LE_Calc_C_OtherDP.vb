@@ -233,9 +233,9 @@ Public Class LE_Calc_C_OtherDP
                         Dim Pfa As Single
 
                         k = kObject.k
-                        ' Gemini converts m_Hw to psi directly and never calls Calc_r, so m_Hw is
-                        ' left unchanged here.
-                        DP = ConvertDPToPSI(m_Hw)
+                        ' Gemini takes m_Hw in DP units, which C3 turns into inches of water below,
+                        ' and never calls Calc_r, so m_Hw is left unchanged here.
+                        DP = m_Hw
                         Dim PfaObject As LE_Calc_Pfa
                         PfaObject = New LE_Calc_Pfa(m_Condition)
 
@@ -276,7 +276,7 @@ Public Class LE_Calc_C_OtherDP
                 PfaObject = New LE_Calc_Pfa(m_Condition)
 
                 Pfa = PfaObject.Pfa
-                r = 1 - g_pwb() * m_Hw * C3() / (1728 * Pfa)
+                r = 1 - g_pwb() * m_Hw / (1728 * Pfa)
         End Select
 
         If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "", m_Condition, "OtherDP Passed into r", CStr(m_Hw))

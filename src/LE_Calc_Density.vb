@@ -180,6 +180,8 @@ Public Class LE_Calc_Density
                             base_z = FormVariables.CompressibilityNorm
                         Case modPublic.Condition.Max
                             base_z = FormVariables.CompressibilityMax
+                        Case modPublic.Condition.Base
+                            base_z = FormVariables.CompressibilityBase
 
                     End Select
 
@@ -241,6 +243,8 @@ Public Class LE_Calc_Density
                             base_z = FormVariables.CompressibilityNorm
                         Case modPublic.Condition.Max
                             base_z = FormVariables.CompressibilityMax
+                        Case modPublic.Condition.Base
+                            base_z = FormVariables.CompressibilityBase
 
                     End Select
 
@@ -689,9 +693,9 @@ Public Class LE_Calc_Density
                 ' about 14.696.
                 totalp = totalp / 0.006894757
 
-                ' For gauge display the base pressure is subtracted from the absolute value.
+                ' For gauge display the base pressure, in psi, is subtracted from the absolute value.
                 If FormVariables.PressureGauge Then
-                    totalp = totalp - FormVariables.BasePressure
+                    totalp = totalp - FormVariables.BasePressure * C5b()
                 End If
 
                 totalp = ConvertPSIAtoSelectedUnits(totalp)

@@ -71,7 +71,7 @@ Public Class LE_Calc_Pfo
         ' In gauge mode this equals Pf + Pba / C5. For example, Pf 50, Pba 14.7 and C5 1 give
         ' 64.7. A zero C5 yields Infinity or NaN.
         m_Pfo = tempPfa / tempC5
-        If DEBUGFLAG Then Results.DebugListAdd("Pfo", "2.3.4", m_Condition, "Pfa", m_Pfo)
+        If DEBUGFLAG Then Results.DebugListAdd("Pfo", "2.3.4", m_Condition, "Pfo", m_Pfo)
         If DEBUGFLAG Then Results.DebugListAdd("Pfo", "2.3.4", m_Condition, "Pfa", tempPfa)
         If DEBUGFLAG Then Results.DebugListAdd("Pfo", "2.3.4", m_Condition, "C5", tempC5)
 

@@ -152,10 +152,10 @@ Public Class LE_Calc_hw
 
         Select Case Eq
 
-            Case 3, 8
+            Case 3, 6, 8, 10, 15
                 Dim _Fs = New LE_Calc_FS(m_Condition).FS
-                ' Maximum flow is C * sqrt(hwMax), with Fs included for Eq 3 and 8. Example: C =
-                ' 50, hwMax = 100 gives 500.
+                ' Maximum flow is C * sqrt(hwMax), with Fs included for the standard-volume
+                ' equations 3, 6, 8, 10 and 15, as in hw below. Example: C = 50, hwMax = 100 gives 500.
                 _tempMax = _C * _Fs * Sqrt(_hwMax)
             Case Else
                 _tempMax = _C * Sqrt(_hwMax)

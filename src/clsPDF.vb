@@ -173,7 +173,7 @@ Public Class clsPDF
         ' Returns 1 if any RemoveDocument call succeeded, and 0 when none did or no documents were
         ' open.
         ClosePDF = 0
-        For PDFdocNum = 1 To NumDocs
+        For PDFdocNum = NumDocs To 1 Step -1
             If QP.RemoveDocument(PDFdocNum) Then ClosePDF = 1
         Next
     End Function

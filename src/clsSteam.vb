@@ -627,6 +627,9 @@ Public Class clsSteam
 
         ' => ZUERST R4_T3 berechnen
         R4_T3 = CalculateRegion4Tv()
+        ' A saturated state lies on the saturation line itself, so it is put on the vapour side, as
+        ' region 2 gives it below 623.15 K.
+        If m_Saturated Then R4_T3 = T3 - 0.000001
 
         If (P > 40) And (P <= 100) Then
             '-------------------P-------------------------

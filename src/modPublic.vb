@@ -237,9 +237,10 @@ Module modPublic
             Next
         End If
     End Sub
-    Function paf() As Single
+    Function paf(Optional ByVal FlowCondition As Condition = Condition.Min) As Single
         'Purpose     : Calculates base air pressure
         'Calculated Properties: paf
+        m_FlowCondition = FlowCondition
         Dim Z As New LE_Calc_Z(m_FlowCondition), myZ As Single = Z.Z
         Dim Pflowing As Single, TBin_R As Single
         Select Case m_FlowCondition
