@@ -161,7 +161,7 @@ Public Class LE_Calc_Betaf
                             'exit tesing if condition.
                             If Differance_Kp < 0.00001 Then
                                 Exit For
-                            ElseIf Differance >= Differance_Kp Or Not IsValidNumber(Differance_Kp) Then
+                            ElseIf (Differance > 0 And Differance_Kp >= Differance) Or Not IsValidNumber(Differance_Kp) Then
                                 If DEBUGFLAG Then Results.DebugListAdd("Betaf", "", m_Condition, "Kp/Y iteration FAIL", CStr(0))
                                 Exit For
                             Else
@@ -184,7 +184,7 @@ Public Class LE_Calc_Betaf
                         If Differance_Kp < 0.00001 Then
                             Results.KpFinal = ReferencePressure
                             Exit For ' FLOW IS FINISHED
-                        ElseIf Differance_Outer >= Differance_Kp Or Not IsValidNumber(Differance_Kp) Then
+                        ElseIf (Differance_Outer > 0 And Differance_Kp >= Differance_Outer) Or Not IsValidNumber(Differance_Kp) Then
                             If DEBUGFLAG Then Results.DebugListAdd("Betaf", "", m_Condition, "Betaf iteration FAIL", CStr(0))
                             Exit For
                         Else

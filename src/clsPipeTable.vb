@@ -539,7 +539,7 @@ Public Class clsPipeTable
     ''' current nominal size.
     ''' </summary>
     Private Function ValidScheduleArray() As String()
-        Dim pNominal As Integer
+        Dim pNominal As Integer = -1
         Dim CtrForState As Integer = 0
         Dim pSize As Integer
         Dim MaterialID As String = "CS"   'Defaults to carbon steel so OK
@@ -571,7 +571,7 @@ Public Class clsPipeTable
         'Choose Valid Sizes from table (Fills columnList)
         For i = 0 To m_SizeCodes.GetUpperBound(0)
             ' A positive entry means this column exists for the nominal row.
-            If m_Table(i, pNominal) > 0 Then
+            If pNominal >= 0 AndAlso m_Table(i, pNominal) > 0 Then
                 ReDim Preserve ColumnList(CtrForState)
                 ColumnList(CtrForState) = m_SizeCodes(i)
                 CtrForState = CtrForState + 1
@@ -605,11 +605,11 @@ Public Class clsPipeTable
 
         Dim CtrForState As Integer = 0
         Dim pSize As Integer
-        Dim pNominal As Integer
+        Dim pNominal As Integer = -1
         Dim MaterialID As String = "CS"   'Defaults to carbon steel so OK
         ' Short: a fractional SizeCode is rounded on assignment, so 40.5 becomes 40 (ties go to
         ' even).
-        Dim pSchedule As Short
+        Dim pSchedule As Short = -1
         Dim NominalList(0) As String    'Needs to match data
         ReDim ValidNominalArray(0)
 
@@ -644,7 +644,7 @@ Public Class clsPipeTable
 
         'Choose Valid Sizes from table
         For i = 0 To m_Table.GetUpperBound(1)
-            If m_Table(pNominal, i) > 0 Then
+            If pNominal >= 0 AndAlso m_Table(pNominal, i) > 0 Then
                 ReDim Preserve NominalList(CtrForState)
                 ' Converted with the same CStr formatting that FindPipeID compares against, so
                 ' these strings can be passed back as Nominal.

@@ -564,6 +564,11 @@ Public Class clsReport
         ' statement, so the rest of the report still loads with whatever could be read.
         On Error GoTo exit_error
         Dim LoadResult As Integer = PDF(FileName)
+        ' A file that does not load leaves the previous document in the library, so nothing is read.
+        If LoadResult = 0 Then
+            MsgBox("Error Loading PDF file.  Please check settings.", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         ReadPDFvariables()
 
         ' PDFvalues receives decoded values, while PDFvariables holds the raw field text used for
@@ -644,6 +649,9 @@ Public Class clsReport
                 Case "Venturi"
                     .MeterBeta = GetDropDownText(GetField("Meter.3"))         'Has PrimaryMaterial shifted one place.  
                     .PrimaryMaterial = PipeTable.GetMaterialFromFileID(GetField("Meter.4"))
+                Case "Venturi Exact Sizing"
+                    .MeterBeta = GetDropDownText(GetField("Meter.2"))
+                    .PrimaryMaterial = PipeTable.GetMaterialFromFileID(GetField("Meter.3"))
                 Case "Gemini"
                     .MeterSensorSize = GetDropDownText(GetField("Meter.2"))
                     .MeterBeta = GetDropDownText(GetField("Meter.3"))
@@ -746,9 +754,9 @@ Public Class clsReport
             ' .EllenixK is read only for calibrated reports. ConstValue.1 returns the unformatted
             ' Kp caption.
             If Settings.Contains("Cal") Then .CalibratedCalc = True : .EllenixK = GetField("ConstValue.1") Else .CalibratedCalc = False
-            ' This runs after the Norm.13 read above and replaces DPnorm with the Norm.12 value
-            ' when the OtherDP token is present.
-            If Settings.Contains("OtherDP") Then .OtherDpCalc = True : .DPnorm = GetField("Norm.12") Else .OtherDpCalc = False
+            ' With the OtherDP token the entered DP is the Norm hw, so DPnorm is read from Norm.13
+            ' again.
+            If Settings.Contains("OtherDP") Then .OtherDpCalc = True : .DPnorm = GetField("Norm.13") Else .OtherDpCalc = False
             .MeterBetaCustom = GetField("CustomBeta")
 
             ' From here any failing read or conversion skips just that assignment, keeping the

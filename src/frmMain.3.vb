@@ -488,7 +488,7 @@ Partial Public Class frmMain
                             cboUnitsFlow.Items.Add(DB.FlowParameters(Index).Units)
 
                             If DB.FlowParameters(Index).FileID = 2 Then
-                                BaseFlowIndex = Index
+                                BaseFlowIndex = cboUnitsFlow.Items.Count - 1
                             End If
                         End If
                     Next

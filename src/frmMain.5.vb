@@ -62,13 +62,13 @@ Partial Public Class frmMain
                     equivID = "Equivalent Pipe Size in Millimeters = "
                     If cboPipeSize.Text <> "" Then
                         idx = Array.IndexOf(arrNominalIn, cboPipeSize.Text)
-                        txtHoverText3.Text = equivID & arrNominalmm(idx)
+                        If idx >= 0 Then txtHoverText3.Text = equivID & arrNominalmm(idx)
                     End If
                 Case "mm"
                     equivID = "Equivalent Pipe Size in Inches = "
                     If cboPipeSize.Text <> "" Then
                         idx = Array.IndexOf(arrNominalmm, cboPipeSize.Text)
-                        txtHoverText3.Text = equivID & arrNominalIn(idx)
+                        If idx >= 0 Then txtHoverText3.Text = equivID & arrNominalIn(idx)
                     End If
             End Select
             txtHoverText3.Visible = True
@@ -99,7 +99,7 @@ Partial Public Class frmMain
             DB.PipeTable.Schedule = PipeScheduleValue
             Dim arrNominal() As String = DB.PipeTable.GetValidNominalArray
             'Populate pipe sizes from the pipe in the list
-            If arrNominal.GetUpperBound(0) <> Nothing Then
+            If arrNominal(0) <> Nothing Then
                 cboPipeSize.Items.Clear()
                 GetLimitsD_Dropdown(Dmin, Dmax)
                 For i = 0 To arrNominal.GetUpperBound(0)

@@ -432,14 +432,13 @@ Partial Public Class frmMain
                 End If
 
                 'Try to go through
-                If .CustomFluidProperties = True And .ReadAttempts = 0 Then
+                If .CustomFluidProperties = True And .ReadAttempts <= 1 Then
                     'ReadAttempts 0 = read everything
                     'ReadAttempts 1 = read everything EXCEPT density, SPG and mw
                     'Viscosity
                     If txtViscosityMin.Text <> .ViscosityMin Then
-                        ' This whole block runs only for custom fluids with ReadAttempts = 0. Any
-                        ' other ReadAttempts value skips viscosity and the isentropic exponent as
-                        ' well.
+                        ' This whole block runs only for custom fluids with ReadAttempts 0 or 1; 1
+                        ' skips density, SPG and MW below.
                         txtViscosityMin.Text = .ViscosityMin
                     End If
                     If txtViscosityNorm.Text <> .ViscosityNorm Then
@@ -460,15 +459,15 @@ Partial Public Class frmMain
                         ' min/norm/max/base and MW. SG copies SPG and Z including base.
                         Case "DENSITY"
                             'Density
-                            If txtDensityMin.Text <> .DensityMin Then
+                            If .ReadAttempts = 0 And txtDensityMin.Text <> .DensityMin Then
                                 txtDensityMin.Text = .DensityMin
                             End If
 
-                            If txtDensityNorm.Text <> .DensityNorm Then
+                            If .ReadAttempts = 0 And txtDensityNorm.Text <> .DensityNorm Then
                                 txtDensityNorm.Text = .DensityNorm
                             End If
 
-                            If txtDensityMax.Text <> .DensityMax Then
+                            If .ReadAttempts = 0 And txtDensityMax.Text <> .DensityMax Then
                                 txtDensityMax.Text = .DensityMax
                             End If
 
@@ -490,21 +489,21 @@ Partial Public Class frmMain
                             End If
 
                             'MW
-                            If txtMW.Text <> .MW Then
+                            If .ReadAttempts = 0 And txtMW.Text <> .MW Then
                                 txtMW.Text = .MW
                             End If
                         Case "SG"
                             'Specific gravity
                             'Minsg
-                            If txtSpgMin.Text <> .SpgMin Then
+                            If .ReadAttempts = 0 And txtSpgMin.Text <> .SpgMin Then
                                 txtSpgMin.Text = .SpgMin
                             End If
                             'SGnorm
-                            If txtSpgNorm.Text <> .SpgNorm Then
+                            If .ReadAttempts = 0 And txtSpgNorm.Text <> .SpgNorm Then
                                 txtSpgNorm.Text = .SpgNorm
                             End If
                             'SGmax
-                            If txtSpgMax.Text <> .SpgMax Then
+                            If .ReadAttempts = 0 And txtSpgMax.Text <> .SpgMax Then
                                 txtSpgMax.Text = .SpgMax
                             End If
 
@@ -528,7 +527,7 @@ Partial Public Class frmMain
                         ' In the MW case the base compressibility is not copied.
                         Case "MW"
                             'Molecular weight
-                            If txtMW.Text <> .MW Then
+                            If .ReadAttempts = 0 And txtMW.Text <> .MW Then
                                 txtMW.Text = .MW
                             End If
 

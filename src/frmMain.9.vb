@@ -144,14 +144,15 @@ Partial Public Class frmMain
                 End If
 
             ElseIf KEY_TYPE = "F" Then
-                'Float - including periods and negative signs
-                If InStr(textbox.Text, ".", CompareMethod.Text) = 0 Then
-                    ' 48 to 57 are the digits "0" to "9". 8 is backspace, 46 is ".", and 45 is
-                    ' "-".
-                    If KEY_ENTERED < 48 Or KEY_ENTERED > 57 Then
-                        If KEY_ENTERED <> 8 And KEY_ENTERED <> 46 And KEY_ENTERED <> 45 Then
-                            KEY_ENTERED = 0
-                        End If
+                'Float - including periods and negative signs; a second period is refused
+                If InStr(textbox.Text, ".", CompareMethod.Text) <> 0 And KEY_ENTERED = 46 Then
+                    KEY_ENTERED = 0
+                End If
+                ' 48 to 57 are the digits "0" to "9". 8 is backspace, 46 is ".", and 45 is
+                ' "-".
+                If KEY_ENTERED < 48 Or KEY_ENTERED > 57 Then
+                    If KEY_ENTERED <> 8 And KEY_ENTERED <> 46 And KEY_ENTERED <> 45 Then
+                        KEY_ENTERED = 0
                     End If
                 End If
             End If

@@ -85,7 +85,8 @@ Public Class UserJobsTests
                  Assert.True(Typed(box, "7"c) And Typed(box, "."c) And Typed(box, "-"c) And Typed(box, ChrW(8)))
                  Assert.False(Typed(box, "a"c))
                  box.Text = "1.5"
-                 Assert.True(Typed(box, "a"c))
+                 Assert.False(Typed(box, "a"c) Or Typed(box, "."c))
+                 Assert.True(Typed(box, "2"c))
                  Invoke(f, "txtBox_Enter", box, EventArgs.Empty)
                  box.Text = "99"
                  Typed(box, ChrW(27))
