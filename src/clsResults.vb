@@ -137,8 +137,8 @@ Public Class clsResults
             End If
             'Exceeds Max de Check
             MsgCount = 0 : If modPublic.FormVariables.FluidMedium = "Gas" Or modPublic.FormVariables.FluidMedium = "Steam" Then
-                ' The header fires on any Error1B, but only conditions without a state error are
-                ' counted into MsgCount below.
+                ' Only conditions without a state error are counted into MsgCount below, and the
+                ' warning is added when one is left, as in the choked-flow check.
                 If .Min.Error1B Or .Norm.Error1B Or .Max.Error1B Then
                     Dim HeaderText As String = "Exceeds max DP at ", StateString As String = "", BodyText_State As String = " conditions.  Max inlet flow is ", BodyText_Flow As String = "", BodyText_MeterStyle As String = " '" & modPublic.FormVariables.UnitsFlow & "' for this ", BodyText_MeterValue As String = ""
                     Select Case modPublic.FormVariables.MeterType
@@ -159,7 +159,7 @@ Public Class clsResults
                         Case 6 : BodyText_Flow = "(" & modPublic.FormatNumber(.Norm.MaxFlowMeter) & ") and (" & modPublic.FormatNumber(.Max.MaxFlowMeter) & ")"
                         Case 7 : BodyText_Flow = "(" & modPublic.FormatNumber(.Min.MaxFlowMeter) & "), (" & modPublic.FormatNumber(.Norm.MaxFlowMeter) & ") and (" & modPublic.FormatNumber(.Max.MaxFlowMeter) & ")"
                     End Select
-                    MsgText = HeaderText & StateString & BodyText_State & BodyText_Flow & BodyText_MeterStyle & BodyText_MeterValue : MsgTextPDF = MsgText : AddWarning(MsgText, MsgTextPDF)
+                    If MsgCount > 0 Then MsgText = HeaderText & StateString & BodyText_State & BodyText_Flow & BodyText_MeterStyle & BodyText_MeterValue : MsgTextPDF = MsgText : AddWarning(MsgText, MsgTextPDF)
                 End If
             End If
             'Exceeds Max dp Check (Liquid)

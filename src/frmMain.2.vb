@@ -221,6 +221,7 @@ Partial Public Class frmMain
         cboUnitsTemperature.SelectedIndex = My.Settings.TemperatureUnit
         cboUnitsDensity.SelectedIndex = My.Settings.DensityUnit
         cboUnitsDP.SelectedIndex = My.Settings.DPUnit
+        cboUnitsFlow.SelectedIndex = My.Settings.FlowUnit
 
         ' An empty user name, or "0", makes the user dialog open before the form is used.
         If My.Settings.UserName = "" Or My.Settings.UserName = "0" Then

@@ -28,6 +28,8 @@ Partial Public Class frmMain
         Static TimerBusy As Boolean = False
         If TimerBusy = False Then
             TimerBusy = True
+            ' The Finally frees the flag when a tick fails, so the next tick calculates again.
+            Try
 
             TimerStart = Now
 
@@ -100,11 +102,18 @@ Partial Public Class frmMain
 
             TimerBusy = False
             TimeSpent = Now.Subtract(TimerStart)
-            ' TimeSpent.Milliseconds is the sub-second part only, so the label reads 0.000 to
-            ' 0.999. For example, 250 ms shows "0.250".
-            Label1.Text = Format(TimeSpent.Milliseconds / 1000, "#,###,##0.000")
+            ' The label shows the tick's whole time in seconds, e.g. 1.25 s shows "1.250".
+            Label1.Text = Format(TimeSpent.TotalMilliseconds / 1000, "#,###,##0.000")
 
             Return False
+            Catch
+                ' A failed report request is not repeated on every later tick.
+                ShowReport = False
+                ShowReportCompare = False
+                Throw
+            Finally
+                TimerBusy = False
+            End Try
         Else
             Return True
         End If

@@ -261,9 +261,10 @@ Partial Public Class frmMain
             End If
             ' Tab pages must be in the same order as ribbon pages, because the tab index is taken
             ' straight from the page index. Any exception ends the handler before this line, so
-            ' the tab is not switched.
+            ' the tab is not switched and the error is shown.
             XtraTabControl1.SelectedTabPageIndex = pg
         Catch ex As Exception
+            MsgBox("Error:  " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -23,4 +23,24 @@ Public Class DataTests
              End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A schedule that the material does not have, or a size that the units do not have, lists
+    ''' nothing, as after switching material or units.
+    ''' </summary>
+    <Fact>
+    Public Sub PipeListsOfAnUnknownScheduleOrSizeAreEmpty()
+        OnUi(Sub()
+                 Main()
+                 With DB.PipeTable
+                     .Material = "316 Stainless Steel" : .Metric = False : .Schedule = "40"
+                     Assert.Equal({CStr(Nothing)}, .GetValidNominalArray)
+                     .Schedule = "40S"
+                     Assert.Contains("4", .GetValidNominalArray)
+                     .Nominal = "4" : .Metric = True
+                     Assert.Equal({CStr(Nothing)}, .GetValidScheduleArray)
+                 End With
+                 Tick(1)
+             End Sub)
+    End Sub
+
 End Class

@@ -150,4 +150,43 @@ Public Class GasTests
              End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Other DPs of a gas give the same flows in any DP units: 40 inH2O is 9.9636 kPa.
+    ''' </summary>
+    <Theory>
+    <InlineData("Venturi", "Classical (SSL)", "0.63 (SSL-3)")>
+    <InlineData("Gemini", "Gemini", "-6")>
+    Public Sub OtherDPFlowsOfAGasDoNotHangOnTheDPUnits(ByVal type As String, ByVal series As String, ByVal size As String)
+        OnUi(Sub()
+                 Dim f = Main()
+                 AirSetB("lb/hr", "", {"14000", "14000", "14000"})
+                 Meter(type, series, size)
+                 Dim d = Global.RenteRen.My.MyProject.Forms.frmOtherDP
+                 d.Show()
+                 d.txtDP1.Text = "40"
+                 Tick()
+                 Dim flow As Double = CDbl(d.txtFlow1.Text)
+                 Pick(f.cboUnitsDP, "kPa")
+                 d.txtDP1.Text = CStr(40 / 4.014631)
+                 Tick()
+                 Near(flow, CDbl(d.txtFlow1.Text), 0.002)
+                 Pick(f.cboUnitsDP, "inH2O")
+                 d.Close()
+             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The coin's throat is the open segment of the pipe, so its area is beta² of the pipe's.
+    ''' </summary>
+    <Fact>
+    Public Sub CoinThroatAreaIsTheOpenSegmentOfThePipe()
+        OnUi(Sub()
+                 AirSetB("lb/hr", "", {"14000", "14000", "14000"})
+                 Meter("Coin Segmented Wedge", "Standard", "Coin-3 (R=0.4)")
+                 Tick()
+                 Dim open As Double = Results(Condition.Norm).Betaf ^ 2 * New LE_Calc_Ain(Condition.Norm).Ain
+                 Near(open, Results(Condition.Norm).Am, 0.001)
+             End Sub)
+    End Sub
+
 End Class

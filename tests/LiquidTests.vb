@@ -216,4 +216,36 @@ Public Class LiquidTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ATickThatFailsLeavesTheCalculationRunning()
+        OnUi(Sub()
+                 Dim f = SetA()
+                 f.txtFlowNorm.Text = "1" & New String("0"c, 40)
+                 Assert.ThrowsAny(Of Exception)(Sub() Invoke(f, "TimerRoutine"))
+                 f.txtFlowNorm.Text = "100"
+                 Tick()
+                 Near(19.5, Value(f.txtDPnorm), 0.01)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub VenturiModelBetaWithoutTheBetaTableIsZero()
+        OnUi(Sub()
+                 SetA()
+                 Dim table = DB.BetaTable
+                 Try
+                     DB.BetaTable = Nothing
+                     For Each model In {"(V-10)", "(V-20)", "(V-38)", "(V-65)"}
+                         FormVariables.MeterBeta = model
+                         Results.Beta = 0
+                         Assert.Equal(0.0F, New LE_Calc_Beta().Beta)
+                     Next
+                 Finally
+                     DB.BetaTable = table
+                     Results.Beta = 0
+                 End Try
+                 Tick()
+             End Sub)
+    End Sub
+
 End Class

@@ -267,7 +267,7 @@ Public Class ReportTests
     <Theory>
     <InlineData("customSG", "SpgNorm")>
     <InlineData("cal", "EllenixK")>
-    <InlineData("otherDP", "")>
+    <InlineData("otherDP", "DPnorm")>
     <InlineData("pitot", "DuctH DuctW")>
     <InlineData("coin", "TubeDescription TubeID")>
     <InlineData("steam", "")>
@@ -308,6 +308,23 @@ Public Class ReportTests
                  File.Delete(other)
                  Assert.StartsWith("Invalid PDF file!", said(0))
                  Assert.EndsWith("Error Loading PDF file.  Please check settings.", said.Last)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImportingAFileThatDoesNotLoadReadsNothingFromTheReportBefore()
+        OnUi(Sub()
+                 Dim f = Main()
+                 Dim said = Run(Sub()
+                                    Setup("water")
+                                    Dim report = Save("a.pdf"), objReport As New clsReport
+                                    objReport.ReadPDF(report)
+                                    Invoke(f, "NewCalc")
+                                    objReport.ReadPDF(ReportsFilePath & "missing.pdf")
+                                    Tick()
+                                    Assert.Equal("", f.txtFlowNorm.Text & f.txtPressureNorm.Text)
+                                End Sub)
+                 Assert.Equal("Error Loading PDF file.  Please check settings.", said.Last)
              End Sub)
     End Sub
 

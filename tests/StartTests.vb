@@ -4,6 +4,7 @@ Public Class StartTests
     Public Sub StartLoadsTheDataAndFillsTheLists()
         OnUi(Sub()
                  Main().cboFluidMedium.SelectedIndex = 0
+                 Main().cboUnitsFlow.SelectedIndex = 9
                  Dim f = Restart()
                  Assert.Contains("Database Version", f.ToolStripStatusLabel1.Text)
                  Assert.Equal(9, f.cboUnitsFlow.SelectedIndex)

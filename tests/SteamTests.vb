@@ -64,6 +64,32 @@ Public Class SteamTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SaturatedByTemperatureTakesOffTheMetricBaseInPsi()
+        OnUi(Sub()
+                 Dim f = Main()
+                 SteamSetC("Saturated Steam", "Temperature", "", "366")
+                 f.cboBaseUnitSelection.SelectedIndex = 1
+                 Tick()
+                 ' 165.03 psia less 101.325 kPa (14.696 psi).
+                 Assert.InRange(Value(f.txtPressureNorm), 150.0, 150.7)
+                 f.cboBaseUnitSelection.SelectedIndex = 0
+             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Saturated steam above 623.15 K (region 3) is vapour, by temperature and by pressure alike:
+    ''' at 633.15 K the vapour is 143.9 kg/m³ and the liquid 528 kg/m³.
+    ''' </summary>
+    <Fact>
+    Public Sub SaturatedSteamInRegion3IsVapour()
+        Dim byT As New clsSteam, byP As New clsSteam
+        byT.Saturated = True : byT.TemperatureK = 633.15
+        Assert.InRange(byT.Density, 140, 148)
+        byP.Saturated = True : byP.PressureMPa = byT.R4BackCalcPressure
+        Assert.InRange(byP.Density, 140, 148)
+    End Sub
+
     ''' <summary>
     ''' IAPWS-IF97's own verification values (regions 1, 2 both sides of 623.15 K, 3 by the backward
     ''' v(p,T) of subregion 3a, 5, the saturation line both ways) and IAPWS 2008 viscosity at 873.15 K
