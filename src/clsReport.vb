@@ -566,7 +566,7 @@ Public Class clsReport
         Dim LoadResult As Integer = PDF(FileName)
         ' A file that does not load leaves the previous document in the library, so nothing is read.
         If LoadResult = 0 Then
-            MsgBox("Error Loading PDF file.  Please check settings.", MsgBoxStyle.Critical)
+            If errShown = False Then MsgBox("Error Loading PDF file.  Please check settings.", MsgBoxStyle.Critical)
             Exit Sub
         End If
         ReadPDFvariables()

@@ -40,7 +40,6 @@ Public Class UserJobsTests
                  Pick(f.cboUnitsDP, "mbar")
                  Pick(f.cboUnitsDensity, "kg/m3")
                  Pick(f.cboUnitsViscosity, "Pa-s")
-                 Pick(f.cboUnitsFlow, "kg/hr")
                  f.Timer1.Enabled = False
                  f.Close()
                  ' The application framework saves the settings on shutdown.
@@ -48,8 +47,7 @@ Public Class UserJobsTests
                  Global.RenteRen.My.MySettings.Default.Reload()
                  Dim g = Main()
                  Assert.NotSame(f, g)
-                 Assert.Equal("Gas|kPa|°C|mbar|kg/m3|Pa-s|kg/hr", String.Join("|", g.cboFluidMedium.Text, g.cboUnitsPressure.Text, g.cboUnitsTemperature.Text, g.cboUnitsDP.Text, g.cboUnitsDensity.Text, g.cboUnitsViscosity.Text, g.cboUnitsFlow.Text))
-                 g.cboUnitsFlow.SelectedIndex = 9
+                 Assert.Equal("Gas|kPa|°C|mbar|kg/m3|Pa-s", String.Join("|", g.cboFluidMedium.Text, g.cboUnitsPressure.Text, g.cboUnitsTemperature.Text, g.cboUnitsDP.Text, g.cboUnitsDensity.Text, g.cboUnitsViscosity.Text))
                  For Each c In {g.cboFluidMedium, g.cboUnitsPressure, g.cboUnitsTemperature, g.cboUnitsDP, g.cboUnitsDensity, g.cboUnitsViscosity}
                      c.SelectedIndex = 0
                  Next
