@@ -26,25 +26,25 @@ Partial Public Class frmMain
                 rdoDensity.Checked = True
             End If
 
-            ' These InputType codes must equal the OptInputType values stored in DB.IO: 3 density,
-            ' 4 gas SG, 5 liquid SG, 7 MW, and 0 when the fluid is not custom.
+            ' These InputType codes must equal the OptInputType values stored in DB.IO, and 0 when
+            ' the fluid is not custom.
             If rdoDensity.Checked = True Then
-                InputType = 3
+                InputType = IO.DensityInput
             ElseIf rdoSG.Checked = True Then
 
                 If Gas = True Then
-                    InputType = 4
+                    InputType = IO.SGsInput
                 Else
-                    InputType = 5
+                    InputType = IO.SGfInput
                 End If
 
             ElseIf rdoMW.Checked = True Then
-                InputType = 7
+                InputType = IO.MWInput
             Else
                 ' With custom fluid on but no radio checked, density is forced so a valid input
                 ' type always results.
                 rdoDensity.Checked = True
-                InputType = 3
+                InputType = IO.DensityInput
             End If
         Else
             ' Clearing the radios for a built-in fluid means switching custom fluid back on later
@@ -56,9 +56,9 @@ Partial Public Class frmMain
         End If
 
         ' Other DP takes precedence over the meter type, so exact sizing meters still get CalcType
-        ' 2 while it is checked.
+        ' OtherDP while it is checked.
         If chkOtherDPcalc.Checked = True Then
-            CalcType = 2
+            CalcType = IO.OtherDP
 
             If Calibrated = True Then
                 If pnlCalculations.Text <> "Calculation  (Calibrated - Enter K, Solve New DP)" Then
@@ -74,7 +74,7 @@ Partial Public Class frmMain
 
             Select Case cboMeterType.Text
                 Case "Venturi Exact Sizing", "Coin Exact Sizing"
-                    CalcType = 1
+                    CalcType = IO.ExactSize
                     If Calibrated = True Then
                         If pnlCalculations.Text <> "Calculation  (Calibrated - Enter K, Solve New DP)" Then
                             pnlCalculations.Text = "Calculation  (Calibrated - Enter K, Solve New DP)"
@@ -86,7 +86,7 @@ Partial Public Class frmMain
                     End If
 
                 Case Else
-                    CalcType = 0
+                    CalcType = IO.Standard
                     If Calibrated = True Then
                         If pnlCalculations.Text <> "Calculation  (Calibrated - Enter K, Solve New DP)" Then
                             pnlCalculations.Text = "Calculation  (Calibrated - Enter K, Solve New DP)"
@@ -158,7 +158,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub NewCalc()
-        Dim c As Z_CalcMethod
+        Dim SavedZMethod As Z_CalcMethod
         '*************************************************
         ' clear all controls on page to start with clean slate
         '*************************************************
@@ -172,13 +172,13 @@ Partial Public Class frmMain
         chkAbsolute.Checked = False
 
         'get coded type and show text
-        c = My.Settings.ZcalcType
+        SavedZMethod = My.Settings.ZcalcType
         ' The Z method radios are set from the saved setting; a value outside the listed cases
-        ' leaves the radios as they were while the label still shows c.ToString.
-        frmZCalcMethod.lblZdefault.Text = c.ToString
+        ' leaves the radios as they were while the label still shows SavedZMethod.ToString.
+        frmZCalcMethod.lblZdefault.Text = SavedZMethod.ToString
 
         'set radio branch
-        Select Case c
+        Select Case SavedZMethod
             Case Z_CalcMethod.API_SRK
                 frmZCalcMethod.rdoAPI_SRK.Checked = True
             Case Z_CalcMethod.Esmaeilzadeh_Roshanfekr
@@ -414,7 +414,7 @@ Partial Public Class frmMain
     '12-16-2014
     'this function invoked in subcalcs and used to insure that all required input data is available
     'cancels subcalc if critical input is missing.
-    Public Function RequiredInputsForSubCalcs(ByVal m_condition As Condition) As Boolean
+    Public Function RequiredInputsForSubCalcs(ByVal FlowCondition As Condition) As Boolean
         'set initially to true. as tests are performed, if any test is false, the overall function will become false
         'but no feedback is given & for max/min calcs the conditions are not output.
         RequiredInputsForSubCalcs = True
@@ -429,7 +429,7 @@ Partial Public Class frmMain
             RequiredInputsForSubCalcs = False
         End If
 
-        Select Case m_condition
+        Select Case FlowCondition
 
             Case Condition.Min
                 If txtFlowMin.Text = "0" Then

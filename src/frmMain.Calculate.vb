@@ -59,7 +59,7 @@ Partial Class frmMain
 
 
                 '   Determine flow rate
-                If DB.IO(IOrowIndex).FlowRate = 11 Then
+                If DB.IO(IOrowIndex).FlowRate = IO.Calculated Then
                     ' The base condition (counter 4) never gets a flow rate. Only the three
                     ' operating conditions do.
                     If ConditionCounter = 1 Then        '   Then "Norm" condition
@@ -77,7 +77,7 @@ Partial Class frmMain
                 If ConditionCounter = 1 Then 'Norm
                     ' hw for this condition is solved before RD and diameter. Keep this order
                     ' within each condition.
-                    If DB.IO(IOrowIndex).DPnorm = 11 Then
+                    If DB.IO(IOrowIndex).DPnorm = IO.Calculated Then
                         Dim LEhwNorm As New LE_Calc_hw(Condition.Norm)          '   <LE.13>
                     End If
                     Dim LERDnorm As New LE_Calc_RD(Condition.Norm)          '   <LE.01>
@@ -85,12 +85,12 @@ Partial Class frmMain
                     ' before Min and Max.
                     Dim LEdNorm As New LE_Calc_diameter(Condition.Norm)     '   <LE.11>
                 ElseIf ConditionCounter = 2 Then 'Min
-                    If DB.IO(IOrowIndex).DPmin = 11 Then
+                    If DB.IO(IOrowIndex).DPmin = IO.Calculated Then
                         Dim LEhwMin As New LE_Calc_hw(Condition.Min)                '   <LE.14>
                     End If
                     Dim LERDmin As New LE_Calc_RD(Condition.Min)                    '   <LE.02>
                 ElseIf ConditionCounter = 3 Then 'Max
-                    If DB.IO(IOrowIndex).DPmax = 11 Then
+                    If DB.IO(IOrowIndex).DPmax = IO.Calculated Then
                         Dim LEhwMax As New LE_Calc_hw(Condition.Max)                '   <LE.15>
                     End If
                     Dim LERDmax As New LE_Calc_RD(Condition.Max)                    '   <LE.03>
@@ -100,7 +100,7 @@ Partial Class frmMain
                 '   Density is a function of base, min, and max conditions and the ratios between those cases; therefore,
                 '   these calcs should only be done on their respective conditions.
                 '   Density must be calculated first because it is used in other calculations.
-                If DB.IO(IOrowIndex).Density = 11 Then
+                If DB.IO(IOrowIndex).Density = IO.Calculated Then
                     If ConditionCounter = 1 Then        '   Then "Norm" condition
                         Dim LEdensityNorm As New LE_Calc_Density(Condition.Norm)        '   <LE.24>
                     ElseIf ConditionCounter = 2 Then    '   Then "Min" condition
@@ -109,7 +109,7 @@ Partial Class frmMain
                         Dim LEdensityMax As New LE_Calc_Density(Condition.Max)          '   <LE.26>
                     End If
                 End If
-                If DB.IO(IOrowIndex).SGf = 11 Then
+                If DB.IO(IOrowIndex).SGf = IO.Calculated Then
                     If ConditionCounter = 1 Then        '   Then "Norm" condition
                         Dim LEsgNorm As New LE_Calc_SG(Condition.Norm)                  '   <LE.21> & <LE.22>
                     ElseIf ConditionCounter = 2 Then    '   Then "Min" condition
@@ -122,7 +122,7 @@ Partial Class frmMain
                 '   Calculate base specific gravity
                 If ConditionCounter = 4 Then    '   if Base condition...                        '   <LE.21>
                     ' Either base SG flag triggers the base calculation.
-                    If DB.IO(IOrowIndex).SGb = 11 Or DB.IO(IOrowIndex).SGs = 11 Then            '   <LE.22>
+                    If DB.IO(IOrowIndex).SGb = IO.Calculated Or DB.IO(IOrowIndex).SGs = IO.Calculated Then            '   <LE.22>
                         Dim LEsgBase As New LE_Calc_SG(Condition.Base)                          '   <LE.21>
                     End If                                                              '   <LE.22>
                 End If
@@ -131,7 +131,7 @@ Partial Class frmMain
 
 #Region "If linear equations do not need to be solved/calculated then just use variables provided by end-user."
 
-                If DB.IO(IOrowIndex).Z = 11 Then
+                If DB.IO(IOrowIndex).Z = IO.Calculated Then
                     If ConditionCounter = 1 Then        '   Then "Norm" condition
                         Dim LEzNorm As New LE_Calc_Z(Condition.Norm)          '   <LE.31>
                     ElseIf ConditionCounter = 2 Then    '   Then "Min" condition
@@ -465,7 +465,7 @@ Partial Class frmMain
 
 
         '   Flow Rate
-        If DB.IO(IOrowIndex).FlowRate = 11 Then
+        If DB.IO(IOrowIndex).FlowRate = IO.Calculated Then
             ' A condition whose own inputs are incomplete gets a blank box instead of a stale or
             ' zero result.
             If RequiredInputsForSubCalcs(Condition.Min) Then
@@ -487,7 +487,7 @@ Partial Class frmMain
         End If
 
         '   Viscosity
-        If DB.IO(IOrowIndex).Viscosity = 11 Then
+        If DB.IO(IOrowIndex).Viscosity = IO.Calculated Then
             If RequiredInputsForSubCalcs(Condition.Min) Then
                 ' The value goes through ToString and is then cut to five significant figures.
                 txtViscosityMin.Text = FormatSigFig(Results(Condition.Min).Viscosity.ToString, 5)
@@ -509,7 +509,7 @@ Partial Class frmMain
         End If
 
         '   Density
-        If DB.IO(IOrowIndex).Density = 11 Then
+        If DB.IO(IOrowIndex).Density = IO.Calculated Then
             If RequiredInputsForSubCalcs(Condition.Min) Then
                 txtDensityMin.Text = FormatSigFig(Results(Condition.Min).Density.ToString, 5)
             Else
@@ -531,7 +531,7 @@ Partial Class frmMain
         '   Fluid specific gravity
         '   The fixed SG is shown in the specificGravityStandard calc in the normal section below
 
-        If DB.IO(IOrowIndex).SGf = 11 Then
+        If DB.IO(IOrowIndex).SGf = IO.Calculated Then
             If RequiredInputsForSubCalcs(Condition.Min) Then
                 txtSpgMin.Text = FormatSigFig(Results(Condition.Min).SG.ToString, 5)
             Else
@@ -553,7 +553,7 @@ Partial Class frmMain
 
 
         ' Either base flag makes the base SG a computed result.
-        If DB.IO(IOrowIndex).SGs = 11 Or DB.IO(IOrowIndex).SGb = 11 Then
+        If DB.IO(IOrowIndex).SGs = IO.Calculated Or DB.IO(IOrowIndex).SGb = IO.Calculated Then
             If RequiredInputsForSubCalcs(Condition.Base) Then
                 txtSpgBase.Text = FormatSigFig(Results(Condition.Base).SG.ToString, 5)
             Else
@@ -562,7 +562,7 @@ Partial Class frmMain
         End If
 
         '   Compressibility factor
-        If DB.IO(IOrowIndex).Z = 11 Then
+        If DB.IO(IOrowIndex).Z = IO.Calculated Then
             If RequiredInputsForSubCalcs(Condition.Min) Then
                 txtZmin.Text = Format(Results(Condition.Min).Z, "#,###,###,##0.0000")
             Else
@@ -589,7 +589,7 @@ Partial Class frmMain
         End If
 
         '   MW
-        If DB.IO(IOrowIndex).MW = 11 Then       '   Need to make sure enough data is available to calculate MW   '005
+        If DB.IO(IOrowIndex).MW = IO.Calculated Then       '   Need to make sure enough data is available to calculate MW   '005
             ' Molecular weight is a single value, so it is shown as soon as any one condition has
             ' enough inputs.
             If RequiredInputsForSubCalcs(Condition.Min) Or RequiredInputsForSubCalcs(Condition.Norm) Or RequiredInputsForSubCalcs(Condition.Max) Then
@@ -600,7 +600,7 @@ Partial Class frmMain
         End If
 
         '   Specific heat ratio
-        If DB.IO(IOrowIndex).k = 11 Then
+        If DB.IO(IOrowIndex).k = IO.Calculated Then
             ' k is taken from Norm first, then Max, then Min, using the first condition with
             ' complete inputs.
             If RequiredInputsForSubCalcs(Condition.Norm) Then
@@ -624,20 +624,20 @@ Partial Class frmMain
             txtReynoldsMax.Text = Format(Results(Condition.Max).RD, "#,###,###,##0.0")
 
             '   Pressure differential
-            If DB.IO(IOrowIndex).DPmin = 11 Then txtDPmin.Text = FormatSigFig(Results(Condition.Min).hw.ToString, 4)
-            If DB.IO(IOrowIndex).DPnorm = 11 Then txtDPnorm.Text = FormatSigFig(Results(Condition.Norm).hw.ToString, 4)
-            If DB.IO(IOrowIndex).DPmax = 11 Then txtDPmax.Text = FormatSigFig(Results(Condition.Max).hw.ToString, 4)
+            If DB.IO(IOrowIndex).DPmin = IO.Calculated Then txtDPmin.Text = FormatSigFig(Results(Condition.Min).hw.ToString, 4)
+            If DB.IO(IOrowIndex).DPnorm = IO.Calculated Then txtDPnorm.Text = FormatSigFig(Results(Condition.Norm).hw.ToString, 4)
+            If DB.IO(IOrowIndex).DPmax = IO.Calculated Then txtDPmax.Text = FormatSigFig(Results(Condition.Max).hw.ToString, 4)
 
             '   k
-            Dim condition1 = Condition.Norm
+            Dim KpCondition = Condition.Norm
             ' Kp comes from Norm unless its flow is zero, then from Max. If Max is also zero, Min
             ' is used even when its own flow is zero.
             If Results(Condition.Norm).FlowRate = 0 Then
-                condition1 = Condition.Max
-                If Results(Condition.Max).FlowRate = 0 Then condition1 = Condition.Min
+                KpCondition = Condition.Max
+                If Results(Condition.Max).FlowRate = 0 Then KpCondition = Condition.Min
             End If
 
-            If DB.IO(IOrowIndex).Kp = 11 Then txtK.Text = Format(Results(condition1).Kp, "#,###,###,##0.0000")
+            If DB.IO(IOrowIndex).Kp = IO.Calculated Then txtK.Text = Format(Results(KpCondition).Kp, "#,###,###,##0.0000")
             ' For a pitot tube, txtBeta is not written in this branch and keeps its previous text.
             If FormVariables.MeterType <> "Pitot Tube" Then
                 '   Beta                                                                                    <20171219.2>
@@ -661,9 +661,9 @@ Partial Class frmMain
     '   Warnings and notes that are saved as public variables in Results object
     Private Sub DisplayErrorLists()
 
-        ' This count is reused for warnings and messages. It holds an upper bound, so the shown
-        ' count is ElementCount + 1.
-        Dim ElementCount As Integer
+        ' This index is reused for warnings and messages. It holds an upper bound, so the shown
+        ' count is LastIndex + 1.
+        Dim LastIndex As Integer
 
         ' When inputs are missing, neither list nor tab title is touched, so the previous warnings
         ' and messages stay on screen.
@@ -673,43 +673,43 @@ Partial Class frmMain
 
 
             '   Warning List
-            Dim characterList As String = ""
+            Dim ListText As String = ""
             If Results.WarningList_Long IsNot Nothing Then
-                ElementCount = Results.WarningList_Long.GetUpperBound(0)
-                For ErrorLoop As Integer = 0 To ElementCount
+                LastIndex = Results.WarningList_Long.GetUpperBound(0)
+                For ErrorLoop As Integer = 0 To LastIndex
                     '   Display elements in list
-                    characterList = characterList & (ErrorLoop + 1) & ")  " & Results.WarningList_Long(ErrorLoop) & vbNewLine & vbNewLine
+                    ListText = ListText & (ErrorLoop + 1) & ")  " & Results.WarningList_Long(ErrorLoop) & vbNewLine & vbNewLine
                 Next
             End If
 
             '   Update warning list on form if different from displayed message
-            If characterList <> txtWarnings.Text Then
+            If ListText <> txtWarnings.Text Then
                 If Results.WarningList_Long Is Nothing Then
                     TabControl1.TabPages.Item(0).Text = "Warnings (0)"
                 Else
                     ' For example, a list with upper bound 2 gives "Warnings (3)".
-                    TabControl1.TabPages.Item(0).Text = "Warnings (" & ElementCount + 1 & ")"
+                    TabControl1.TabPages.Item(0).Text = "Warnings (" & LastIndex + 1 & ")"
                 End If
-                txtWarnings.Text = characterList
+                txtWarnings.Text = ListText
             End If
 
-            characterList = ""
+            ListText = ""
             If Results.MessageList_Long IsNot Nothing Then
-                ElementCount = Results.MessageList_Long.GetUpperBound(0)
+                LastIndex = Results.MessageList_Long.GetUpperBound(0)
                 For ErrorLoop As Integer = 0 To Results.MessageList_Long.GetUpperBound(0)
-                    characterList = characterList & (ErrorLoop + 1) & ")  " & Results.MessageList_Long(ErrorLoop) & vbNewLine & vbNewLine
+                    ListText = ListText & (ErrorLoop + 1) & ")  " & Results.MessageList_Long(ErrorLoop) & vbNewLine & vbNewLine
                 Next
             End If
 
             '   Update message list on form if different from displayed message
-            If characterList <> txtMessages.Text Then
+            If ListText <> txtMessages.Text Then
                 ' When the list is Nothing, the built text is empty, so the title is set to zero.
                 If Results.MessageList_Long Is Nothing Then
                     TabControl1.TabPages.Item(1).Text = "Messages (0)"
                 Else
-                    TabControl1.TabPages.Item(1).Text = "Messages (" & ElementCount + 1 & ")"
+                    TabControl1.TabPages.Item(1).Text = "Messages (" & LastIndex + 1 & ")"
                 End If
-                txtMessages.Text = characterList
+                txtMessages.Text = ListText
             End If
 
         End If

@@ -36,7 +36,7 @@ Partial Class frmMain
     Friend WithEvents txtFlowMax As System.Windows.Forms.TextBox
     Friend WithEvents txtPressureMax As System.Windows.Forms.TextBox
     Friend WithEvents txtTemperatureMax As System.Windows.Forms.TextBox
-    Friend WithEvents txtSGunits As System.Windows.Forms.Label
+    Friend WithEvents lblSGunits As System.Windows.Forms.Label
     Friend WithEvents lblViscosity As System.Windows.Forms.Label
     Friend WithEvents txtZbase As System.Windows.Forms.TextBox
     Friend WithEvents cboUnitsDensity As System.Windows.Forms.ComboBox

@@ -192,7 +192,7 @@ Partial Class frmMain
         Me.txtFlowMax = New System.Windows.Forms.TextBox()
         Me.txtPressureMax = New System.Windows.Forms.TextBox()
         Me.txtTemperatureMax = New System.Windows.Forms.TextBox()
-        Me.txtSGunits = New System.Windows.Forms.Label()
+        Me.lblSGunits = New System.Windows.Forms.Label()
         Me.lblZtype = New System.Windows.Forms.Label()
         Me.cboUnitsDensity = New System.Windows.Forms.ComboBox()
         Me.cboUnitsViscosity = New System.Windows.Forms.ComboBox()
@@ -1873,7 +1873,7 @@ Partial Class frmMain
         'SplitContainer1.Panel2
         '
         Me.SplitContainer1.Panel2.Controls.Add(Me.rdoSGb)
-        Me.SplitContainer1.Panel2.Controls.Add(Me.txtSGunits)
+        Me.SplitContainer1.Panel2.Controls.Add(Me.lblSGunits)
         Me.SplitContainer1.Panel2.Controls.Add(Me.lblZtype)
         Me.SplitContainer1.Panel2.Controls.Add(Me.cboUnitsDensity)
         Me.SplitContainer1.Panel2.Controls.Add(Me.cboUnitsViscosity)
@@ -2199,15 +2199,15 @@ Partial Class frmMain
         Me.txtTemperatureMax.TabIndex = 181
         Me.txtTemperatureMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'txtSGunits
+        'lblSGunits
         '
-        Me.txtSGunits.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.txtSGunits.Location = New System.Drawing.Point(419, 52)
-        Me.txtSGunits.Name = "txtSGunits"
-        Me.txtSGunits.Size = New System.Drawing.Size(93, 19)
-        Me.txtSGunits.TabIndex = 140
-        Me.txtSGunits.Text = "Air Base"
-        Me.txtSGunits.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblSGunits.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblSGunits.Location = New System.Drawing.Point(419, 52)
+        Me.lblSGunits.Name = "lblSGunits"
+        Me.lblSGunits.Size = New System.Drawing.Size(93, 19)
+        Me.lblSGunits.TabIndex = 140
+        Me.lblSGunits.Text = "Air Base"
+        Me.lblSGunits.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblZtype
         '

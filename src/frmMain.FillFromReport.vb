@@ -4,7 +4,6 @@ Imports System.Drawing
 Imports System.IO
 Imports RenteRen.modPublic
 Imports RenteRen.Enumerations
-Imports Models
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraEditors.ViewInfo
@@ -33,7 +32,7 @@ Partial Public Class frmMain
         ' Any failing statement is skipped and the next one runs, so one value the form will not
         ' take does not stop the rest of the pass. Such failures leave no trace.
         On Error Resume Next
-        For lngCnt = 0 To 6
+        For Pass = 0 To 6
             'Quote
             With PDFvalues
                 ' Each control is written only when its text differs, so later passes leave
@@ -77,11 +76,11 @@ Partial Public Class frmMain
                 End If
 
                 ' Custom Primary Material
-                Dim strTemp As String = .CustomPRIMARY_MaterialDescription
+                Dim CustomDescription As String = .CustomPRIMARY_MaterialDescription
                 ' An empty description means no custom primary material. The thermal expansion
                 ' factor is copied only together with a description.
-                If strTemp <> "" Then
-                    OtherMaterialPrimary.txtDescription.Text = strTemp
+                If CustomDescription <> "" Then
+                    OtherMaterialPrimary.txtDescription.Text = CustomDescription
                     OtherMaterialPrimary.txtThermalExpansion.Text = .CustomPRIMARY_MaterialThermalExpFactor
                 End If
 
@@ -175,10 +174,10 @@ Partial Public Class frmMain
                     cboPipeMaterial.Text = .PipeMaterial
                 End If
                 ' Custom Pipe Material
-                strTemp = .CustomPIPE_MaterialDescription
+                CustomDescription = .CustomPIPE_MaterialDescription
                 ' An empty description means no custom pipe material, and nothing is copied.
-                If strTemp <> "" Then
-                    OtherMaterialPipe.txtDescription.Text = strTemp
+                If CustomDescription <> "" Then
+                    OtherMaterialPipe.txtDescription.Text = CustomDescription
                     OtherMaterialPipe.txtThermalExpansion.Text = .CustomPIPE_MaterialThermalExpFactor
                 End If
 

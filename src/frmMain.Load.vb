@@ -9,8 +9,8 @@ Partial Public Class frmMain
 
     Private Sub btnExit_Click(sender As Object, e As EventArgs)
         ' Any answer other than Yes leaves the application running.
-        Dim msgboxresult As MsgBoxResult = MsgBox("Do you wish to exit RenteRen?", MsgBoxStyle.YesNo, "Please Confirm")
-        If msgboxresult = MsgBoxResult.Yes Then Application.Exit()
+        Dim answer As MsgBoxResult = MsgBox("Do you wish to exit RenteRen?", MsgBoxStyle.YesNo, "Please Confirm")
+        If answer = MsgBoxResult.Yes Then Application.Exit()
     End Sub
 
     Private Sub OpenPDF()
@@ -120,7 +120,7 @@ Partial Public Class frmMain
 
     Private Sub frmMain_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Ctrl+Alt+D turns on the debug display only when DEBUGFLAG is set.
-        If e.Control And e.Alt And e.KeyCode.ToString = "D" Then
+        If e.Control And e.Alt And e.KeyCode = Keys.D Then
             If DEBUGFLAG Then DebugDisplayFlag = True
         End If
     End Sub
@@ -251,15 +251,15 @@ Partial Public Class frmMain
     End Sub
 
 
-    Dim bt As String
+    Dim lastMeterType As String
     Private Sub cboMeterType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboMeterType.SelectedIndexChanged
 
         ' This must be read before cboPipeStyle.Items.Clear(), which resets SelectedIndex to -1.
         Dim selStyle As Integer = cboPipeStyle.SelectedIndex
 
-        ' bt holds the last meter type handled. The lists are rebuilt only when the type really
+        ' lastMeterType holds the last meter type handled. The lists are rebuilt only when the type really
         ' changes, so picking the same type again keeps the chosen shape, beta and size.
-        If cboMeterType.Text <> bt Then
+        If cboMeterType.Text <> lastMeterType Then
             cboMeterShape.Items.Clear()
             cboMeterBeta.Items.Clear()
             cboMeterSize.Items.Clear()
@@ -347,7 +347,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             cboPipeStyle.SelectedIndex = -1
         End Try
-        bt = cboMeterType.Text
+        lastMeterType = cboMeterType.Text
 
     End Sub
 

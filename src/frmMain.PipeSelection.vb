@@ -31,7 +31,7 @@ Partial Public Class frmMain
         Dim Dmin As Single
         Dim Dmax As Single
 #End Region
-        Dim Unique As Boolean = False
+        Dim KeepListItems As Boolean = False
         Dim PipeID As String = "Invalid"
         ' Hover text is shown only while a material list is dropped down, and hidden as soon as it
         ' closes.
@@ -49,7 +49,7 @@ Partial Public Class frmMain
         End If
         Dim arrNominalIn() As String = Nothing
         Dim arrNominalmm() As String = Nothing
-        Dim equivID As String = ""
+        Dim EquivalentSizeCaption As String = ""
         ' The inch and millimetre nominal arrays are read as parallel lists. The equivalent size
         ' is the entry at the same index in the other array; for example, if the chosen inch size
         ' is at index 3, the text shows the mm array's index 3.
@@ -59,16 +59,16 @@ Partial Public Class frmMain
             Dim idx As Integer
             Select Case cboPipeUnits.Text
                 Case "in"
-                    equivID = "Equivalent Pipe Size in Millimeters = "
+                    EquivalentSizeCaption = "Equivalent Pipe Size in Millimeters = "
                     If cboPipeSize.Text <> "" Then
                         idx = Array.IndexOf(arrNominalIn, cboPipeSize.Text)
-                        If idx >= 0 Then txtHoverText3.Text = equivID & arrNominalmm(idx)
+                        If idx >= 0 Then txtHoverText3.Text = EquivalentSizeCaption & arrNominalmm(idx)
                     End If
                 Case "mm"
-                    equivID = "Equivalent Pipe Size in Inches = "
+                    EquivalentSizeCaption = "Equivalent Pipe Size in Inches = "
                     If cboPipeSize.Text <> "" Then
                         idx = Array.IndexOf(arrNominalmm, cboPipeSize.Text)
-                        If idx >= 0 Then txtHoverText3.Text = equivID & arrNominalIn(idx)
+                        If idx >= 0 Then txtHoverText3.Text = EquivalentSizeCaption & arrNominalIn(idx)
                     End If
             End Select
             txtHoverText3.Visible = True
@@ -76,10 +76,10 @@ Partial Public Class frmMain
         Else
             txtHoverText3.Visible = False
         End If
-        ' While one of these lists is open, Unique stays True so the lists below are not cleared
+        ' While one of these lists is open, KeepListItems stays True so the lists below are not cleared
         ' and rebuilt under the user's cursor.
         If cboPipeMaterial.DroppedDown = True Or cboPipeSchedule.DroppedDown = True Or cboPipeSize.DroppedDown = True Then
-            Unique = True
+            KeepListItems = True
         End If
 #Region "Set Values to Be Checked"
         Dim PipeStyleValue As String = cboPipeStyle.Text
@@ -171,21 +171,21 @@ Partial Public Class frmMain
                     DB.PipeTable.Metric = True
                 End If
                 Dim arrSchedule() As String = DB.PipeTable.GetAllPipeSchedules
-                ' With Unique set, the schedule and size lists keep their current items and only
+                ' With KeepListItems set, the schedule and size lists keep their current items and only
                 ' the matching entry is acted on.
-                If Unique = False Then cboPipeSchedule.Items.Clear()
+                If KeepListItems = False Then cboPipeSchedule.Items.Clear()
                 For j = 0 To arrSchedule.GetUpperBound(0)
-                    If Unique = False Then cboPipeSchedule.Items.Add(arrSchedule(j))
+                    If KeepListItems = False Then cboPipeSchedule.Items.Add(arrSchedule(j))
                     ' Only the schedule matching the current text loads sizes, so at most one
                     ' schedule drives the size list.
                     If PipeScheduleValue = arrSchedule(j) Then
                         DB.PipeTable.Schedule = PipeScheduleValue
                         Dim arrNominal() As String = DB.PipeTable.GetValidNominalArray
-                        If Unique = False Then cboPipeSize.Items.Clear()
+                        If KeepListItems = False Then cboPipeSize.Items.Clear()
                         'Populate pipe sizes from the pipe in the list
                         GetLimitsD_Dropdown(Dmin, Dmax)
                         For k = 0 To arrNominal.GetUpperBound(0)
-                            If Unique = False And CDbl(arrNominal(k)) >= Dmin And CDbl(arrNominal(k)) <= Dmax Then cboPipeSize.Items.Add(arrNominal(k))
+                            If KeepListItems = False And CDbl(arrNominal(k)) >= Dmin And CDbl(arrNominal(k)) <= Dmax Then cboPipeSize.Items.Add(arrNominal(k))
                             If PipeSizeValue = arrNominal(k) Then
                                 cboPipeSize.Text = PipeSizeValue
                                 DB.PipeTable.Nominal = PipeSizeValue
@@ -266,7 +266,7 @@ Partial Public Class frmMain
     ''' in inches and are converted at the end.
     ''' </summary>
     Private Sub GetLimitsD_Dropdown(ByRef Dmin As Single, ByRef Dmax As Single)
-        Dim scratchRange As Single
+        Dim AyrSizeLimit As Single
         ' For a String, comparing with Nothing is also True for "", so an empty series falls back
         ' to the wide 0 to 1000 range.
         If FormVariables.MeterSeries = Nothing Then
@@ -302,16 +302,16 @@ Partial Public Class frmMain
                                 'all the data for the bore DIA is set up on an imperial basis.
                                 Select Case FormVariables.PipeUnits
                                     Case "in"
-                                        scratchRange = 10.00
+                                        AyrSizeLimit = 10.00
                                     Case "mm"
-                                        scratchRange = 250.00
+                                        AyrSizeLimit = 250.00
                                 End Select
                                 Size = "AYR1"
                                 If FormVariables.PipeNominalSize <> "" Then
                                     ' The size must be strictly above the threshold to select
                                     ' AYR2; exactly 10 in or 250 mm stays AYR1. CSng throws if the
                                     ' nominal size text is not numeric.
-                                    If CSng(FormVariables.PipeNominalSize) > scratchRange Then Size = "AYR2"
+                                    If CSng(FormVariables.PipeNominalSize) > AyrSizeLimit Then Size = "AYR2"
                                 End If
                             End If
                         Case "2 1/4"" (57mm)"

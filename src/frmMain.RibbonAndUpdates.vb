@@ -131,7 +131,7 @@ Partial Public Class frmMain
         If (Control.ModifierKeys And Keys.Control) <> Keys.Control Then
             ' A custom or tube pipe size is free text, so type "A" skips both filters below and
             ' accepts any key.
-            If textbox.Name.ToString = "txtPipe1" And cboPipeStyle.Text = "Tube/Custom Pipe" Then
+            If textbox.Name = "txtPipe1" And cboPipeStyle.Text = "Tube/Custom Pipe" Then
                 KEY_TYPE = "A"
             End If
 
@@ -179,10 +179,8 @@ Partial Public Class frmMain
                              txtViscosityMin.Enter, txtViscosityNorm.Enter, txtSpecificHeatRatio.Enter, _
                              txtZbase.Enter, txtZmax.Enter, txtZmin.Enter, txtZnorm.Enter
 
-        Dim tb As TextBox
-        tb = CType(sender, TextBox)
         ' One shared field serves all boxes, so it only holds the value of the box entered last.
-        ESCrecallText = tb.Text
+        ESCrecallText = CType(sender, TextBox).Text
     End Sub
     ''' <summary>
     ''' Clicking the checked box again checks it back, so Absolute and Gauge always switch each
@@ -318,7 +316,7 @@ Partial Public Class frmMain
 
                 ' The folder part is kept with its trailing backslash, e.g. "C:\Reports\tag.pdf"
                 ' gives "C:\Reports\".
-                Dim endOfPath As Integer = CInt(newPath.LastIndexOf("\") + 1)
+                Dim endOfPath As Integer = newPath.LastIndexOf("\") + 1
                 My.Settings.ReportsPath = Mid(newPath, 1, endOfPath)
 
                 ToolStripStatusLabel2.Text = "|  " + System.IO.Path.GetFileName(SaveFileDialog1.FileName)
@@ -438,7 +436,7 @@ Partial Public Class frmMain
     ''' in every group it visits.
     ''' </summary>
     Private Sub HideSkins()
-        Dim Result As Boolean = False
+        Dim StandardSkinsFound As Boolean = False
         Dim SkinsToHide() As String = {"DevExpress Style", "DevExpress Dark Style", "Visual Studio 2013 Dark"}
 
         Try
@@ -468,12 +466,12 @@ Partial Public Class frmMain
                     Next
 
                     If ItemGroup.Caption = "Standard Skins" Then
-                        Result = True
+                        StandardSkinsFound = True
                     Else
                         ' Before "Standard Skins" is found, every earlier group has been removed,
                         ' so the current group is always at index 0. After it is found, Standard
                         ' sits at 0 and the current group at 1.
-                        If Result = False Then
+                        If StandardSkinsFound = False Then
                             GalleryDropDown1.Gallery.Groups.RemoveAt(0)
                             ' Removing shifts the next group into this index, so i steps back to
                             ' visit it.

@@ -1,7 +1,5 @@
 Imports DevExpress.XtraPdfViewer
 Imports DevExpress.XtraEditors
-Imports RenteRen.modMath
-Imports RenteRen.modEquationVariables
 Imports RenteRen.modPublic
 Imports DevExpress.Utils
 Imports DevExpress.XtraEditors.Controls
@@ -39,7 +37,7 @@ Partial Public Class frmMain
             ' The form is read into a new object every tick and then swapped into FormVariables,
             ' so values from the previous tick never carry over. This holds even for fields
             ' ReadForm leaves unset, such as Beta when chkOtherDPcalc is checked.
-            Dim strFormVariables As New clsFormVariables
+            Dim NewFormVariables As New clsFormVariables
             ' These three UI refreshes run before ReadForm so the values read reflect the pipe,
             ' meter shape and visibility choices already corrected for this tick. Reading first
             ' would pick up choices that are about to be replaced.
@@ -47,9 +45,9 @@ Partial Public Class frmMain
             cboMeterShape_CheckIfUpdated()
             UpdateUI()                      'this allows the UI update to reflect the current choices
 
-            ReadForm(strFormVariables)
+            ReadForm(NewFormVariables)
 
-            FormVariables = strFormVariables
+            FormVariables = NewFormVariables
 
             If DebugDisplayFlag Then
                 ' The flag is cleared before ShowDebug, so each request opens the debug display
@@ -64,8 +62,6 @@ Partial Public Class frmMain
             DisplayErrorLists()
 
             If ShowReport = True Or ShowReportCompare = True Then
-                Dim Interval As Int32 = Timer1.Interval
-
                 Dim Report As New clsReport
 
                 'default if no compare is not to use compare
@@ -126,9 +122,9 @@ Partial Public Class frmMain
     ''' for blank or non-numeric text such as "" or "abc". IsNumeric and CSng both follow the
     ''' current culture, so "1,5" and "1.5" can read differently on different machines.
     ''' </summary>
-    Private Function ConvertSingle(ByVal tmpTextBox As TextBox)
-        If IsNumeric(tmpTextBox.Text) Then
-            Return CSng(tmpTextBox.Text)
+    Private Function ConvertSingle(ByVal ValueTextBox As TextBox)
+        If IsNumeric(ValueTextBox.Text) Then
+            Return CSng(ValueTextBox.Text)
         Else
             Return Nothing
         End If
@@ -202,12 +198,12 @@ Partial Public Class frmMain
 
 #Region "Flip the Form control values to the Variable software record"
 
-    Private Sub ReadForm(ByRef strFormVariables As clsFormVariables)
+    Private Sub ReadForm(ByRef NewFormVariables As clsFormVariables)
 
         'This sub inputs data from the form into the variable
 
 
-        With strFormVariables
+        With NewFormVariables
 
             'punch through check boxes
             .CustomFluidProperties = chkCustomFluid.Checked

@@ -13,11 +13,11 @@ Partial Public Class frmMain
     Public Sub cboMeterShape_CheckIfUpdated()
         ' Static, so the last seen shape survives between calls; it starts empty, so the first
         ' non-empty shape always fills the lists.
-        Static s As String = ""
+        Static LastShape As String = ""
 
         ' Both lists are emptied before refilling, so a shape not matched below leaves both lists
         ' empty.
-        If cboMeterShape.Text <> s And cboMeterType.Text <> "Coin Segmented Wedge" Then
+        If cboMeterShape.Text <> LastShape And cboMeterType.Text <> "Coin Segmented Wedge" Then
             cboMeterBeta.Items.Clear()
             cboMeterSize.Items.Clear()
 
@@ -49,7 +49,7 @@ Partial Public Class frmMain
 
         ' Stored even when the wedge check skipped the refill, so a later call with the same shape
         ' text changes nothing.
-        s = cboMeterShape.Text
+        LastShape = cboMeterShape.Text
     End Sub
 
     Private Sub rdoDensity_CheckedChanged(sender As Object, e As EventArgs) Handles rdoDensity.CheckedChanged
@@ -85,7 +85,7 @@ Partial Public Class frmMain
     ''' Handles chkCustomFluid. Setting that box's Checked in code also runs this routine, as
     ''' UpdateUI does for steam.
     ''' </summary>
-    Private Sub chkOverride_CheckedChanged(sender As Object, e As EventArgs) Handles chkCustomFluid.CheckedChanged
+    Private Sub chkCustomFluid_CheckedChanged(sender As Object, e As EventArgs) Handles chkCustomFluid.CheckedChanged
         If chkCustomFluid.Checked Then
             chkCustomFluid.ForeColor = Color.Yellow
             ' For "Other" every property field is cleared so the custom fluid starts empty.
@@ -137,7 +137,7 @@ Partial Public Class frmMain
             rdoDensity.BackColor = Color.DarkGray
             rdoSG.BackColor = Color.DarkGray
             rdoMW.BackColor = Color.DarkGray
-            txtSGunits.BackColor = Color.DarkGray
+            lblSGunits.BackColor = Color.DarkGray
             btnClear.BackColor = Color.DarkGray
             btnClear.Visible = True
             ToolTip1.Active = True
@@ -177,7 +177,7 @@ Partial Public Class frmMain
             rdoDensity.BackColor = Color.Transparent
             rdoSG.BackColor = Color.Transparent
             rdoMW.BackColor = Color.Transparent
-            txtSGunits.BackColor = Color.Transparent
+            lblSGunits.BackColor = Color.Transparent
             btnClear.BackColor = Color.Transparent
             btnClear.Visible = False
             ToolTip1.Active = False
@@ -262,11 +262,11 @@ Partial Public Class frmMain
         ' Liquefied Gas is referenced to air even when the medium is Liquid, because this test
         ' comes first.
         If cboFluidMedium.Text = "Gas" Or cboFluidType.Text = "Liquefied Gas" Then
-            txtSGunits.Text = "(Based on Air)"
+            lblSGunits.Text = "(Based on Air)"
         ElseIf cboFluidMedium.Text = "Liquid" Then
-            txtSGunits.Text = "(Based on Water)"
+            lblSGunits.Text = "(Based on Water)"
         Else
-            txtSGunits.Text = ""
+            lblSGunits.Text = ""
         End If
 
 
