@@ -116,7 +116,7 @@ Module StringConst
     ' sensor sizes
     Public Const constEllipse12mm = "1/2"" (12mm)"
     ''' <summary>
-    ''' The doubled quote inside a VB string gives one inch mark, so this shows as 1/2" (12mm).
+    ''' The doubled quote inside a VB string gives one inch mark, so this shows as 7/8" (22mm).
     ''' </summary>
     Public Const constEllipse22mm = "7/8"" (22mm)"
     Public Const constEllipse32mm = "1 1/4"" (32mm)"

@@ -117,19 +117,15 @@ Public Class clsPDF
 
     ReadOnly Property GetFieldValue(FieldName As String) As String
         Get
-            Dim mStr As String
             mFieldName = FieldName
-            mStr = mGetFieldValue()
-            Return mStr
+            Return mGetFieldValue()
         End Get
     End Property
 
     ReadOnly Property GetFieldCaption(FieldName As String) As String
         Get
-            Dim mStr As String
             mFieldName = FieldName
-            mStr = mGetFieldCaption()
-            Return mStr
+            Return mGetFieldCaption()
         End Get
     End Property
 
@@ -141,13 +137,13 @@ Public Class clsPDF
     ''' over from the previous call unless they are set again.
     ''' </summary>
     Public Sub Fill()
-        Dim F As Integer
-        F = QP.FindFormFieldByTitle(mFieldName)
-        If F <> 0 Then
-            QP.SetFormFieldValue(F, mFieldValue)
-            QP.SetFormFieldCaption(F, mFieldCaption)
-            If mFieldHighlight = True Then QP.SetFormFieldBackgroundColor(F, 1, 1, 0)
-            QP.UpdateAppearanceStream(F)
+        Dim FieldIndex As Integer
+        FieldIndex = QP.FindFormFieldByTitle(mFieldName)
+        If FieldIndex <> 0 Then
+            QP.SetFormFieldValue(FieldIndex, mFieldValue)
+            QP.SetFormFieldCaption(FieldIndex, mFieldCaption)
+            If mFieldHighlight = True Then QP.SetFormFieldBackgroundColor(FieldIndex, 1, 1, 0)
+            QP.UpdateAppearanceStream(FieldIndex)
         End If
     End Sub
 
@@ -182,29 +178,29 @@ Public Class clsPDF
     ''' A missing field and an empty value both give "", so use FieldExists to tell them apart.
     ''' </summary>
     Private Function mGetFieldValue() As String
-        Dim F As Integer
-        F = QP.FindFormFieldByTitle(mFieldName)
-        If F <> 0 Then
-            mGetFieldValue = QP.GetFormFieldValue(F)
+        Dim FieldIndex As Integer
+        FieldIndex = QP.FindFormFieldByTitle(mFieldName)
+        If FieldIndex <> 0 Then
+            mGetFieldValue = QP.GetFormFieldValue(FieldIndex)
         Else
             mGetFieldValue = ""
         End If
     End Function
 
     Private Function mGetFieldCaption() As String
-        Dim F As Integer
-        F = QP.FindFormFieldByTitle(mFieldName)
-        If F <> 0 Then
-            mGetFieldCaption = QP.GetFormFieldCaption(F)
+        Dim FieldIndex As Integer
+        FieldIndex = QP.FindFormFieldByTitle(mFieldName)
+        If FieldIndex <> 0 Then
+            mGetFieldCaption = QP.GetFormFieldCaption(FieldIndex)
         Else
             mGetFieldCaption = ""
         End If
     End Function
 
     Private Function mDoesFormFieldExist() As Boolean
-        Dim F As Integer
-        F = QP.FindFormFieldByTitle(mFieldName)
-        If F = 0 Then
+        Dim FieldIndex As Integer
+        FieldIndex = QP.FindFormFieldByTitle(mFieldName)
+        If FieldIndex = 0 Then
             mDoesFormFieldExist = False
         Else
             mDoesFormFieldExist = True

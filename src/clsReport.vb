@@ -8,7 +8,7 @@ Public Class clsReport
     ''' document was loaded last: a template in PopulatePDF, or an imported report in ReadPDF.
     ''' </summary>
     Dim PDF As New clsPDF
-    Dim Result As Boolean
+    Dim AnyPdfClosed As Boolean
     ''' <summary>
     ''' Set on every PopulatePDF call and read by SetField. It keeps its value after the call.
     ''' </summary>
@@ -23,8 +23,8 @@ Public Class clsReport
     ''' ReadPDFvariables.
     ''' </summary>
     Public Sub PopulatePDF(ByVal FilePath As String, Optional ByVal Compare As Boolean = False)
-        Dim temp As Single
-        Dim Temp_PDF As Boolean = False
+        Dim PressureLossPercent As Single
+        Dim IsPreview As Boolean = False
 
         ' ReportsFilePath is joined directly to the file name, so it must end with a path
         ' separator.
@@ -37,13 +37,13 @@ Public Class clsReport
         Dim EquationNumber As Integer
 
         'Close existing PDF's
-        Result = (PDF.ClosePDFs <> 0)
+        AnyPdfClosed = (PDF.ClosePDFs <> 0)
 
         ' The viewers are closed before their files are rewritten below.
         frmMain.PdfViewer1.CloseDocument()
         frmMain.PdfViewerRight.CloseDocument()
 
-        Dim numberID As String = ""
+        Dim HeaderFileName As String = ""
         Dim iSlash As Integer
 
         ' Example: "C:\R\a.pdf" gives iSlash 5, and Mid from position 6 gives "a.pdf", so the
@@ -51,14 +51,14 @@ Public Class clsReport
         ' is used.
         If FilePath <> "Temp.pdf" Then    'Upon SaveAs - directly open the PDF file using it's own window
             iSlash = FilePath.LastIndexOf("\") + 1
-            numberID = Mid(FilePath, iSlash + 1, FilePath.Length - iSlash) & "  -  "
-            Temp_PDF = False
+            HeaderFileName = Mid(FilePath, iSlash + 1, FilePath.Length - iSlash) & "  -  "
+            IsPreview = False
 
             frmMain.PdfViewerLeft.CloseDocument()
 
         Else                            'Upon Show Report - load report into main window
             If Compare = True Then FilePath = TempFilePath2 Else FilePath = TempFilePath
-            Temp_PDF = True
+            IsPreview = True
         End If
 
         EquationNumber = FindEquation()                                                                       'Find which equation #
@@ -74,7 +74,7 @@ Public Class clsReport
             End Try
         End If
 
-        Try     'Print use Equation 15 - .........'
+        Try
             Dim PDF_templateFilePath As String = Application.StartupPath & "\Templates\Equation" & EquationNumber & ".pdf"
 
             ' Calling PDF with a path loads that file, and 0 means it failed. Exit Try still runs
@@ -124,7 +124,7 @@ Public Class clsReport
                 ' ReadPDF splits this text on "." and " " to recover the program and database
                 ' versions. Changing its layout changes what imports read as version numbers.
                 SetField("Version", "Version " & Application.ProductVersion & "." & VersionMajor & "." & VersionMinor)
-                SetField("Header", headerCaption & numberID & Format(Now, "MMMM d, yyyy"))
+                SetField("Header", headerCaption & HeaderFileName & Format(Now, "MMMM d, yyyy"))
                 SetField("General.0", .QuoteNum)
                 SetField("General.1", .WorkNum)
                 SetField("General.2", .TagNum)
@@ -290,14 +290,14 @@ Public Class clsReport
 
                 ' N and Kp come from the first condition with a non-zero flow, in the order Norm,
                 ' Max, Min. If all three flows are zero, Min is used.
-                Dim j As Condition = Condition.Norm
+                Dim ConstantsCondition As Condition = Condition.Norm
 
-                If Results(Condition.Norm).FlowRate = 0 Then j = Condition.Max
-                If j = Condition.Max And Results(Condition.Max).FlowRate = 0 Then j = Condition.Min
+                If Results(Condition.Norm).FlowRate = 0 Then ConstantsCondition = Condition.Max
+                If ConstantsCondition = Condition.Max And Results(Condition.Max).FlowRate = 0 Then ConstantsCondition = Condition.Min
 
-                SetField("ConstValue.0", Format(Results(j).N, "#,###,###,##0.0000"), Results(j).N)
+                SetField("ConstValue.0", Format(Results(ConstantsCondition).N, "#,###,###,##0.0000"), Results(ConstantsCondition).N)
 
-                SetField("ConstValue.1", Format(Results(j).Kp, "#,###,###,##0.0000"), Results(j).Kp)
+                SetField("ConstValue.1", Format(Results(ConstantsCondition).Kp, "#,###,###,##0.0000"), Results(ConstantsCondition).Kp)
 
 
                 ' The caption is the unformatted diameter. ReadPDF reads it back into TubeID for
@@ -450,18 +450,18 @@ Public Class clsReport
                 ' shown as " (20%)". A zero hw with a positive hl gives infinity, and a negative
                 ' result also gives " (err%)". Zero over zero gives NaN and falls back to Max,
                 ' then to Min. If all three are NaN the PPL field is left as the template has it.
-                temp = Results(Condition.Norm).hl / Results(Condition.Norm).hw * 100
-                If temp > 100 Or temp < 0 Then
+                PressureLossPercent = Results(Condition.Norm).hl / Results(Condition.Norm).hw * 100
+                If PressureLossPercent > 100 Or PressureLossPercent < 0 Then
                     SetField("PPL", " (err%)")
-                ElseIf Not Single.IsNaN(temp) Then
-                    SetField("PPL", " (" & temp.ToString("0") & "%)")
+                ElseIf Not Single.IsNaN(PressureLossPercent) Then
+                    SetField("PPL", " (" & PressureLossPercent.ToString("0") & "%)")
                 Else
-                    temp = Results(Condition.Max).hl / Results(Condition.Max).hw * 100
-                    If Not Single.IsNaN(temp) Then
-                        SetField("PPL", " (" & temp.ToString("0") & "%)")
+                    PressureLossPercent = Results(Condition.Max).hl / Results(Condition.Max).hw * 100
+                    If Not Single.IsNaN(PressureLossPercent) Then
+                        SetField("PPL", " (" & PressureLossPercent.ToString("0") & "%)")
                     Else
-                        temp = Results(Condition.Min).hl / Results(Condition.Min).hw * 100
-                        If Not Single.IsNaN(temp) Then SetField("PPL", " (" & temp.ToString("0") & "%)")
+                        PressureLossPercent = Results(Condition.Min).hl / Results(Condition.Min).hw * 100
+                        If Not Single.IsNaN(PressureLossPercent) Then SetField("PPL", " (" & PressureLossPercent.ToString("0") & "%)")
                     End If
                 End If
 
@@ -514,13 +514,13 @@ Public Class clsReport
 
             ' SaveFilePath returns 0 when the file cannot be written.
             If PDF.SaveFilePath(FilePath) = 0 Then  'Save the PDF file in the temp pdf location
-                If Temp_PDF = True Then
+                If IsPreview = True Then
                     MsgBox("Unable to save PDF file and therefore cannot be viewed.", MsgBoxStyle.Exclamation)
                 Else
                     MsgBox("Unable to save PDF file.", MsgBoxStyle.Exclamation)
                 End If
             Else
-                If Temp_PDF = True Then      'If the temp pdf is finished, open the PDF file in the viewer
+                If IsPreview = True Then      'If the temp pdf is finished, open the PDF file in the viewer
                     ' PdfViewer1 always reloads Temp.pdf. In compare mode this is the earlier
                     ' report shown beside Temp2.pdf, so Temp.pdf must already exist from a
                     ' previous run.
@@ -574,23 +574,23 @@ Public Class clsReport
         ' PDFvalues receives decoded values, while PDFvariables holds the raw field text used for
         ' highlighting.
         With frmMain.PDFvalues
-            Dim val As String = GetField("Version")
-            .Version = val
-            Dim temp() As String = val.Split("."c)
+            Dim VersionText As String = GetField("Version")
+            .Version = VersionText
+            Dim VersionParts() As String = VersionText.Split("."c)
 
-            If temp.GetUpperBound(0) >= 3 Then
-                Dim temp0() As String = temp(0).Split(" "c)
+            If VersionParts.GetUpperBound(0) >= 3 Then
+                Dim VersionWords() As String = VersionParts(0).Split(" "c)
 
-                PVMajor = temp0(1) : PVMinor = temp(1)
-                If temp.GetUpperBound(0) = 3 Then
-                    CVMajor = temp(2) : CVMinor = temp(3)
-                ElseIf temp.GetUpperBound(0) = 4 Then
-                    CVMajor = temp(3) : CVMinor = temp(4)
+                PVMajor = VersionWords(1) : PVMinor = VersionParts(1)
+                If VersionParts.GetUpperBound(0) = 3 Then
+                    CVMajor = VersionParts(2) : CVMinor = VersionParts(3)
+                ElseIf VersionParts.GetUpperBound(0) = 4 Then
+                    CVMajor = VersionParts(3) : CVMinor = VersionParts(4)
                 End If
-                val = Application.ProductVersion
-                temp = val.Split("."c)
+                VersionText = Application.ProductVersion
+                VersionParts = VersionText.Split("."c)
                 Dim AppEllenixMajor, AppEllenixMinor, AppCalcMajor, AppCalcMinor As Integer
-                AppEllenixMajor = temp(0) : AppEllenixMinor = temp(1)
+                AppEllenixMajor = VersionParts(0) : AppEllenixMinor = VersionParts(1)
                 AppCalcMajor = VersionMajor : AppCalcMinor = VersionMinor
 
                 ' Only one message is shown. A program-version difference takes priority over a
@@ -967,7 +967,6 @@ exit_error:
         'This function will return true if the field from the PDF differs in value.  This allows variances to be highlighted
         'and easily recognized by the user. 
         '-------------------------------------------------------------------------------------------------------------------------
-        Dim isDifferent As Boolean = False
         Dim PdfVariableValue As String
 
         With frmMain.PDFvariables
@@ -1080,9 +1079,7 @@ exit_error:
 
         ' VB string inequality treats Nothing and "" as equal, so a field absent from the loaded
         ' report matches a field written as "".
-        If PdfVariableValue <> FieldValue Then isDifferent = True
-
-        Return isDifferent
+        Return PdfVariableValue <> FieldValue
     End Function
 
     ''' <summary>
@@ -1093,8 +1090,7 @@ exit_error:
     ''' </summary>
     Private Sub SetField(ByVal FieldName As String, ByVal FieldValue As String, Optional ByVal FieldCaption As String = "")
         '-------------------------------------------------------------------------------------------------------------------------
-        'This new version of SetField will provide options and capabilities to set various field entries in the PDF form to
-        'either store a value or provide the ability to make comparisons against other PDF's. 
+        'Sets a field's value and caption in the PDF form and, when comparing against another PDF, its highlight.
         'Options include "Read-only", storing the FieldName and storing the FieldValue.
         '-------------------------------------------------------------------------------------------------------------------------
         Dim highlight As Boolean = False
@@ -1204,7 +1200,7 @@ exit_error:
                         End Select
                 End Select
 
-            Case FormVariables.PipeSchedule      'FileSelectorSchedule')
+            Case FormVariables.PipeSchedule
                 ' For any style other than "Pipe" the function falls through and returns 0.
                 If FormVariables.PipeStyle = "Pipe" Then Return PipeTable.GetScheduleFileID
 
@@ -1318,7 +1314,7 @@ exit_error:
 
                 End Select
 
-            Case "PipeSchedule"      'FileSelectorSchedule')
+            Case "PipeSchedule"
                 If FormVariables.PipeStyle = "Pipe" Then Return PipeTable.GetScheduleFromFileID(FileID)
 
             Case "PipeMaterial", "PrimaryMaterial"

@@ -3,7 +3,7 @@ Public Class clsResults
     ''' One row of the debug trace, recording the routine, equation, condition, description and
     ''' result text.
     ''' </summary>
-    Public Structure List : Public Routine, EQnumber, Symbol, Description, Result As String : Public FlowCondition As modPublic.Condition : End Structure
+    Public Structure DebugEntry : Public Routine, EQnumber, Symbol, Description, Result As String : Public FlowCondition As modPublic.Condition : End Structure
     Private Min As New clsResultsEachCondition, Norm As New clsResultsEachCondition, Max As New clsResultsEachCondition, Base As New clsResultsEachCondition
     ''' <summary>
     ''' This is the default property, so Results(Condition.Min) reaches the Min set; any other
@@ -44,7 +44,6 @@ Public Class clsResults
     ''' </summary>
     Public Sub Clear()
         Me.Min.Clear() : Me.Norm.Clear() : Me.Max.Clear() : Me.Base.Clear()
-        Me.FlowEquation = 0
         Me.FlowEquation = Nothing : Me.Beta = Nothing : Me.D = Nothing : Me.h = Nothing : Me.KpFinal = Nothing : Me.BetaFinal = Nothing : Me.L = Nothing : Me.Mgas = Nothing : Me.Pba = Nothing
         Me.DebugList = Nothing : Me.DebugEqOrder = Nothing : Me.CallTotal = Nothing
         Me.MessageList_Short = Nothing : Me.MessageList_Long = Nothing : Me.WarningList_Short = Nothing : Me.WarningList_Long = Nothing
@@ -56,7 +55,7 @@ Public Class clsResults
     Public Beta, D, h, KpFinal, BetaFinal, L, Mgas, Pba As Single
     Public MessageList_Short(), MessageList_Long(), WarningList_Short(), WarningList_Long() As String
     Private m_REmin, m_REmin_spec, m_REmax_spec As Single, m_FluidCode As Integer, m_TempMin, m_TempMax, m_BetaMax, m_BetaMin As Single
-    Public CallTotal As Integer, CallTotalLimit As Integer = 5000, DebugEqOrder() As String, DebugList() As clsResults.List
+    Public CallTotal As Integer, CallTotalLimit As Integer = 5000, DebugEqOrder() As String, DebugList() As clsResults.DebugEntry
 
 #Region "ERROR LISTS & PDF WARNINGS"
     Public Sub DebugAddEqOrder(ByVal EquationName As String)
@@ -95,10 +94,10 @@ Public Class clsResults
     End Sub
     ''' <summary>
     ''' Builds the warning and message lists from the per-condition results and the form inputs;
-    ''' each check resets MsgCount and adds at most one entry.
+    ''' each check resets ConditionMask and adds at most one entry.
     ''' </summary>
     Public Sub CreateErrorLists()
-        Dim MsgCount As Integer = 0, MsgText, MsgTextPDF As String
+        Dim ConditionMask As Integer = 0, MsgText, MsgTextPDF As String
         Dim RMinError, RNormError, RMaxError As Boolean
         RMinError = False : RNormError = False : RMaxError = False
         Dim FlowAdj As Boolean = modPublic.FormVariables.MeterSeries = "Classical (SSL)" Or modPublic.FormVariables.MeterSeries = "Nozzle (SSM)"
@@ -113,17 +112,17 @@ Public Class clsResults
             If .Norm.Error50 Or .Norm.Error51 Or .Norm.Error54 Then RNormError = True
             If .Max.Error50 Or .Max.Error51 Or .Max.Error54 Then RMaxError = True
             'Choked Flow Check
-            MsgCount = 0 : If modPublic.FormVariables.FluidMedium = "Gas" Or modPublic.FormVariables.FluidMedium = "Steam" Then
-                If .Min.Error1A And RMinError = False Then MsgCount += 1
-                If .Norm.Error1A And RNormError = False Then MsgCount += 2
-                If .Max.Error1A And RMaxError = False Then MsgCount += 4
-                If MsgCount > 0 Then
+            ConditionMask = 0 : If modPublic.FormVariables.FluidMedium = "Gas" Or modPublic.FormVariables.FluidMedium = "Steam" Then
+                If .Min.Error1A And RMinError = False Then ConditionMask += 1
+                If .Norm.Error1A And RNormError = False Then ConditionMask += 2
+                If .Max.Error1A And RMaxError = False Then ConditionMask += 4
+                If ConditionMask > 0 Then
                     Dim HeaderText As String = "Inlet conditions exceed sonic velocity at ", StateString As String = "", BodyText_State As String = " conditions.  Max inlet flow is ", BodyText_Flow As String = "", Footer As String = " '" & modPublic.FormVariables.UnitsFlow & "' for this pipe size."
-                    StateString = GetStateString(MsgCount)
-                    ' MsgCount is a bit set with Min = 1, Norm = 2 and Max = 4, so every sum from
+                    StateString = GetStateString(ConditionMask)
+                    ' ConditionMask is a bit set with Min = 1, Norm = 2 and Max = 4, so every sum from
                     ' 1 to 7 names one mix of conditions; for example Min and Max give 5 and print
                     ' two figures.
-                    Select Case MsgCount
+                    Select Case ConditionMask
                         Case 1 : BodyText_Flow = "(" & modPublic.FormatNumber(.Min.MaxFlowInlet) & ")"
                         Case 2 : BodyText_Flow = "(" & modPublic.FormatNumber(.Norm.MaxFlowInlet) & ")"
                         Case 3 : BodyText_Flow = "(" & modPublic.FormatNumber(.Min.MaxFlowInlet) & ") and (" & modPublic.FormatNumber(.Norm.MaxFlowInlet) & ")"
@@ -136,8 +135,8 @@ Public Class clsResults
                 End If
             End If
             'Exceeds Max de Check
-            MsgCount = 0 : If modPublic.FormVariables.FluidMedium = "Gas" Or modPublic.FormVariables.FluidMedium = "Steam" Then
-                ' Only conditions without a state error are counted into MsgCount below, and the
+            ConditionMask = 0 : If modPublic.FormVariables.FluidMedium = "Gas" Or modPublic.FormVariables.FluidMedium = "Steam" Then
+                ' Only conditions without a state error are counted into ConditionMask below, and the
                 ' warning is added when one is left, as in the choked-flow check.
                 If .Min.Error1B Or .Norm.Error1B Or .Max.Error1B Then
                     Dim HeaderText As String = "Exceeds max DP at ", StateString As String = "", BodyText_State As String = " conditions.  Max inlet flow is ", BodyText_Flow As String = "", BodyText_MeterStyle As String = " '" & modPublic.FormVariables.UnitsFlow & "' for this ", BodyText_MeterValue As String = ""
@@ -146,11 +145,11 @@ Public Class clsResults
                         Case "Coin Segmented Wedge", "Coin Exact Sizing" : BodyText_MeterValue = "wedge ratio."
                         Case "Pitot Tube" : BodyText_MeterValue = "probe size."
                     End Select
-                    If .Min.Error1B And RMinError = False Then MsgCount += 1
-                    If .Norm.Error1B And RNormError = False Then MsgCount += 2
-                    If .Max.Error1B And RMaxError = False Then MsgCount += 4
-                    StateString = GetStateString(MsgCount)
-                    Select Case MsgCount
+                    If .Min.Error1B And RMinError = False Then ConditionMask += 1
+                    If .Norm.Error1B And RNormError = False Then ConditionMask += 2
+                    If .Max.Error1B And RMaxError = False Then ConditionMask += 4
+                    StateString = GetStateString(ConditionMask)
+                    Select Case ConditionMask
                         Case 1 : BodyText_Flow = "(" & modPublic.FormatNumber(.Min.MaxFlowMeter) & ")"
                         Case 2 : BodyText_Flow = "(" & modPublic.FormatNumber(.Norm.MaxFlowMeter) & ")"
                         Case 3 : BodyText_Flow = "(" & modPublic.FormatNumber(.Min.MaxFlowMeter) & ") and (" & modPublic.FormatNumber(.Norm.MaxFlowMeter) & ")"
@@ -159,206 +158,205 @@ Public Class clsResults
                         Case 6 : BodyText_Flow = "(" & modPublic.FormatNumber(.Norm.MaxFlowMeter) & ") and (" & modPublic.FormatNumber(.Max.MaxFlowMeter) & ")"
                         Case 7 : BodyText_Flow = "(" & modPublic.FormatNumber(.Min.MaxFlowMeter) & "), (" & modPublic.FormatNumber(.Norm.MaxFlowMeter) & ") and (" & modPublic.FormatNumber(.Max.MaxFlowMeter) & ")"
                     End Select
-                    If MsgCount > 0 Then MsgText = HeaderText & StateString & BodyText_State & BodyText_Flow & BodyText_MeterStyle & BodyText_MeterValue : MsgTextPDF = MsgText : AddWarning(MsgText, MsgTextPDF)
+                    If ConditionMask > 0 Then MsgText = HeaderText & StateString & BodyText_State & BodyText_Flow & BodyText_MeterStyle & BodyText_MeterValue : MsgTextPDF = MsgText : AddWarning(MsgText, MsgTextPDF)
                 End If
             End If
             'Exceeds Max dp Check (Liquid)
-            MsgCount = 0 : If modPublic.FormVariables.FluidMedium = "Liquid" Then
+            ConditionMask = 0 : If modPublic.FormVariables.FluidMedium = "Liquid" Then
                 Dim MaxdpMin As Single = .Min.hwMax, MaxdpNorm As Single = .Norm.hwMax, MaxdpMax As Single = .Max.hwMax
                 ' RequiredInputsForSubCalcs gates each condition on its inputs being filled, and
                 ' the limit is inclusive: hw equal to hwMax is already flagged.
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso RMinError = False AndAlso .Min.hw >= MaxdpMin Then MsgCount += 1
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso RNormError = False AndAlso .Norm.hw >= MaxdpNorm Then MsgCount += 2
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso RMaxError = False AndAlso .Max.hw >= MaxdpMax Then MsgCount += 4
-                Dim geoX As String = ""
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso RMinError = False AndAlso .Min.hw >= MaxdpMin Then ConditionMask += 1
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso RNormError = False AndAlso .Norm.hw >= MaxdpNorm Then ConditionMask += 2
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso RMaxError = False AndAlso .Max.hw >= MaxdpMax Then ConditionMask += 4
+                Dim GeometryText As String = ""
                 Select Case modPublic.FormVariables.MeterType
-                    Case "Venturi", "Venturi Exact Sizing", "Gemini" : geoX = "beta."
-                    Case "Coin Segmented Wedge", "Coin Exact Sizing" : geoX = "ratio."
-                    Case "Pitot Tube" : geoX = "pipe size."
+                    Case "Venturi", "Venturi Exact Sizing", "Gemini" : GeometryText = "beta."
+                    Case "Coin Segmented Wedge", "Coin Exact Sizing" : GeometryText = "ratio."
+                    Case "Pitot Tube" : GeometryText = "pipe size."
                 End Select
-                If MsgCount <> 0 Then
+                If ConditionMask <> 0 Then
                     ' FindEquation is called once here, and its routing decides whether FS applies
                     ' to every condition below.
-                    Dim MaxFlow, HeaderText, BodyText As String : MaxFlow = "" : Dim EquationRouting = modFindEquation.FindEquation() : Dim Temp As Single
-                    Select Case MsgCount
+                    Dim MaxFlow, HeaderText, BodyText As String : MaxFlow = "" : Dim EquationRouting = modFindEquation.FindEquation() : Dim ConditionMaxFlow As Single
+                    Select Case ConditionMask
                         Case 1
                             ' Max liquid flow is sqrt(hwMax) * C, for example sqrt(100) * 2.5 =
                             ' 25, and is also scaled by FS when the equation routing is 6.
-                            Temp = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
                             ' Assigning the Single to a String uses the default conversion, not
                             ' FormatNumber, so this figure keeps full precision unlike the gas and
                             ' steam messages.
-                            MaxFlow = Temp
+                            MaxFlow = ConditionMaxFlow
                         Case 2
-                            Temp = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
-                            MaxFlow = Temp
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
+                            MaxFlow = ConditionMaxFlow
                         Case 4
-                            Temp = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
-                            MaxFlow = Temp
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
+                            MaxFlow = ConditionMaxFlow
                         Case 3
-                            Temp = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
                             ' When more than one condition is listed, each figure gets its own
                             ' condition tag so the reader can tell the values apart.
-                            MaxFlow = Temp & "(Min) "
-                            Temp = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
-                            MaxFlow &= Temp & "(Norm) "
+                            MaxFlow = ConditionMaxFlow & "(Min) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
+                            MaxFlow &= ConditionMaxFlow & "(Norm) "
                         Case 5
-                            Temp = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
-                            MaxFlow = Temp & "(Min) "
-                            Temp = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
-                            MaxFlow &= Temp & "(Max) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
+                            MaxFlow = ConditionMaxFlow & "(Min) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
+                            MaxFlow &= ConditionMaxFlow & "(Max) "
                         Case 6
-                            Temp = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
-                            MaxFlow = Temp & "(Norm) "
-                            Temp = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
-                            MaxFlow &= Temp & "(Max) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
+                            MaxFlow = ConditionMaxFlow & "(Norm) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
+                            MaxFlow &= ConditionMaxFlow & "(Max) "
                         Case 7
-                            Temp = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
-                            MaxFlow = Temp & "(Min) "
-                            Temp = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
-                            MaxFlow &= Temp & "(Norm) "
-                            Temp = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
-                            If EquationRouting = 6 Then Temp *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
-                            MaxFlow &= Temp & "(Max) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMin) * modPublic.Results.Flowing(modPublic.Condition.Min).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Min).FS
+                            MaxFlow = ConditionMaxFlow & "(Min) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpNorm) * modPublic.Results.Flowing(modPublic.Condition.Norm).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Norm).FS
+                            MaxFlow &= ConditionMaxFlow & "(Norm) "
+                            ConditionMaxFlow = System.Math.Sqrt(MaxdpMax) * modPublic.Results.Flowing(modPublic.Condition.Max).C
+                            If EquationRouting = 6 Then ConditionMaxFlow *= modPublic.Results.Flowing(modPublic.Condition.Max).FS
+                            MaxFlow &= ConditionMaxFlow & "(Max) "
                     End Select
-                    MsgText = "Exceeds max dp at " & GetStateString(MsgCount)
-                    HeaderText = "Exceeds max dp at " & GetStateString(MsgCount) : BodyText = ".  Max flow Is " & MaxFlow & " For this " & geoX : MsgText = HeaderText & BodyText : MsgTextPDF = MsgText : AddWarning(MsgText, MsgTextPDF)
+                    HeaderText = "Exceeds max dp at " & GetStateString(ConditionMask) : BodyText = ".  Max flow Is " & MaxFlow & " For this " & GeometryText : MsgText = HeaderText & BodyText : MsgTextPDF = MsgText : AddWarning(MsgText, MsgTextPDF)
                 End If
             End If
             'REynolds Min Check
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso RMinError = False AndAlso .Min.RD < m_REmin Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso RNormError = False AndAlso .Norm.RD < m_REmin Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso RMaxError = False AndAlso .Max.RD < m_REmin Then MsgCount += 4
-            If MsgCount <> 0 Then MsgText = "Low Reynolds at " & GetStateString(MsgCount) : MsgTextPDF = "Low Reynolds at " & GetStateString(MsgCount) : AddWarning(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso RMinError = False AndAlso .Min.RD < m_REmin Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso RNormError = False AndAlso .Norm.RD < m_REmin Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso RMaxError = False AndAlso .Max.RD < m_REmin Then ConditionMask += 4
+            If ConditionMask <> 0 Then MsgText = "Low Reynolds at " & GetStateString(ConditionMask) : MsgTextPDF = "Low Reynolds at " & GetStateString(ConditionMask) : AddWarning(MsgText, MsgTextPDF)
             'Resonance Calc Check (Single)
-            MsgCount = 0 : If modPublic.FormVariables.MeterType = "Pitot Tube" And modPublic.FormVariables.MeterSupport = "Single" Then
+            ConditionMask = 0 : If modPublic.FormVariables.MeterType = "Pitot Tube" And modPublic.FormVariables.MeterSupport = "Single" Then
                 ' A single-support probe is flagged when the entered flow lies within that
                 ' condition's resonance band from ResonanceLow to ResonanceHigh.
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMin, .Min.ResonanceLow, .Min.ResonanceHigh) = True Then MsgCount += 1
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowNorm, .Norm.ResonanceLow, .Norm.ResonanceHigh) = True Then MsgCount += 2
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMax, .Max.ResonanceLow, .Max.ResonanceHigh) = True Then MsgCount += 4
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMin, .Min.ResonanceLow, .Min.ResonanceHigh) = True Then ConditionMask += 1
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowNorm, .Norm.ResonanceLow, .Norm.ResonanceHigh) = True Then ConditionMask += 2
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMax, .Max.ResonanceLow, .Max.ResonanceHigh) = True Then ConditionMask += 4
             End If
-            ' This If sits outside the support block; MsgCount was reset just above, so it stays 0
+            ' This If sits outside the support block; ConditionMask was reset just above, so it stays 0
             ' unless the probe is single-support.
-            If MsgCount <> 0 Then MsgText = "Resonance at " & GetStateString(MsgCount) : MsgTextPDF = "Resonance at " & GetStateString(MsgCount) & ".  Use dual support Or increase probe size If possible." : AddWarning(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "Resonance at " & GetStateString(ConditionMask) : MsgTextPDF = "Resonance at " & GetStateString(ConditionMask) & ".  Use dual support Or increase probe size If possible." : AddWarning(MsgText, MsgTextPDF)
             'Resonance Calc Check (Dual)
-            MsgCount = 0 : If modPublic.FormVariables.MeterType = "Pitot Tube" And modPublic.FormVariables.MeterSupport = "Double" Then
+            ConditionMask = 0 : If modPublic.FormVariables.MeterType = "Pitot Tube" And modPublic.FormVariables.MeterSupport = "Double" Then
                 ' These tests match the single-support check; only the advice in the PDF text
                 ' differs.
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMin, .Min.ResonanceLow, .Min.ResonanceHigh) = True Then MsgCount += 1
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowNorm, .Norm.ResonanceLow, .Norm.ResonanceHigh) = True Then MsgCount += 2
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMax, .Max.ResonanceLow, .Max.ResonanceHigh) = True Then MsgCount += 4
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMin, .Min.ResonanceLow, .Min.ResonanceHigh) = True Then ConditionMask += 1
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowNorm, .Norm.ResonanceLow, .Norm.ResonanceHigh) = True Then ConditionMask += 2
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.InRange(modPublic.FormVariables.FlowMax, .Max.ResonanceLow, .Max.ResonanceHigh) = True Then ConditionMask += 4
             End If
-            If MsgCount <> 0 Then MsgText = "Resonance at " & GetStateString(MsgCount) : MsgTextPDF = "Resonance at " & GetStateString(MsgCount) & ".  Increase probe size If possible or consult Ellenix." : AddWarning(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "Resonance at " & GetStateString(ConditionMask) : MsgTextPDF = "Resonance at " & GetStateString(ConditionMask) & ".  Increase probe size If possible or consult Ellenix." : AddWarning(MsgText, MsgTextPDF)
             'Pressure Less Than Zero
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMin) <= 0 Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureNorm) <= 0 Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMax) <= 0 Then MsgCount += 4
-            If MsgCount <> 0 Then MsgText = "Low inlet pressure at " & GetStateString(MsgCount) : MsgTextPDF = "Low inlet pressure at " & GetStateString(MsgCount) & ".  Check that you are Using the proper type Of unit (absolute Vs gauge)." : AddWarning(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMin) <= 0 Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureNorm) <= 0 Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMax) <= 0 Then ConditionMask += 4
+            If ConditionMask <> 0 Then MsgText = "Low inlet pressure at " & GetStateString(ConditionMask) : MsgTextPDF = "Low inlet pressure at " & GetStateString(ConditionMask) & ".  Check that you are Using the proper type Of unit (absolute Vs gauge)." : AddWarning(MsgText, MsgTextPDF)
             'Exceeds max dp Check (Gas / Steam)
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso RMinError = False AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMin) <= modPublic.ConvertDPToPSI(.Min.hw) Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso RNormError = False AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureNorm) <= modPublic.ConvertDPToPSI(.Norm.hw) Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso RMaxError = False AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMax) <= modPublic.ConvertDPToPSI(.Max.hw) Then MsgCount += 4
-            If MsgCount <> 0 Then MsgText = "Exceeds max dp at " & GetStateString(MsgCount) : MsgTextPDF = "Differential pressure exceeds inlet pressure at " & GetStateString(MsgCount) & ".  Please increase beta ratio If possible." : AddWarning(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso RMinError = False AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMin) <= modPublic.ConvertDPToPSI(.Min.hw) Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso RNormError = False AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureNorm) <= modPublic.ConvertDPToPSI(.Norm.hw) Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso RMaxError = False AndAlso modPublic.ConvertToPSIA(modPublic.FormVariables.PressureMax) <= modPublic.ConvertDPToPSI(.Max.hw) Then ConditionMask += 4
+            If ConditionMask <> 0 Then MsgText = "Exceeds max dp at " & GetStateString(ConditionMask) : MsgTextPDF = "Differential pressure exceeds inlet pressure at " & GetStateString(ConditionMask) & ".  Please increase beta ratio If possible." : AddWarning(MsgText, MsgTextPDF)
             'Warnings with No Thermal Expansion Factor entered
-            MsgCount = 0 : If modPublic.FormVariables.PipeMaterial = "Other" And modPublic.FormVariables.CustomPIPE_MaterialThermalExpFactor = 0 Or modPublic.FormVariables.PrimaryMaterial = "Other" And modPublic.FormVariables.CustomPRIMARY_MaterialThermalExpFactor = 0 Then MsgCount += 1
-            If MsgCount <> 0 Then MsgText = "No thermal expansion entered." : MsgTextPDF = "No thermal expansion factor has been entered for a custom material.  The default values used are equivalent to grade 316 stainless steel." : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If modPublic.FormVariables.PipeMaterial = "Other" And modPublic.FormVariables.CustomPIPE_MaterialThermalExpFactor = 0 Or modPublic.FormVariables.PrimaryMaterial = "Other" And modPublic.FormVariables.CustomPRIMARY_MaterialThermalExpFactor = 0 Then ConditionMask += 1
+            If ConditionMask <> 0 Then MsgText = "No thermal expansion entered." : MsgTextPDF = "No thermal expansion factor has been entered for a custom material.  The default values used are equivalent to grade 316 stainless steel." : AddMessage(MsgText, MsgTextPDF)
             'Warning with included adjustment for Duct Measurement
-            MsgCount = 0 : If modPublic.FormVariables.MeterType = "Pitot Tube" And modPublic.FormVariables.PipeStyle = "Duct" Then MsgCount += 1
+            ConditionMask = 0 : If modPublic.FormVariables.MeterType = "Pitot Tube" And modPublic.FormVariables.PipeStyle = "Duct" Then ConditionMask += 1
             ' Only a PDF note is given; AddMessage still stores the empty short text so the short
             ' and long lists keep the same indices.
-            If MsgCount <> 0 Then MsgText = "" : MsgTextPDF = "Probe length based on height dimension of duct." : AddMessage(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "" : MsgTextPDF = "Probe length based on height dimension of duct." : AddMessage(MsgText, MsgTextPDF)
             'Warnings with no Z entered (Gas, Manual, non DENSITY mode)
-            MsgCount = 0 : If modPublic.FormVariables.FluidMedium = "Gas" And modPublic.FormVariables.CustomFluidProperties = True And modPublic.FormVariables.CustomFluidDataInputType <> "DENSITY" Then
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.FormVariables.CompressibilityMin = 0 Then MsgCount += 1
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.FormVariables.CompressibilityNorm = 0 Then MsgCount += 2
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.FormVariables.CompressibilityMax = 0 Then MsgCount += 4
+            ConditionMask = 0 : If modPublic.FormVariables.FluidMedium = "Gas" And modPublic.FormVariables.CustomFluidProperties = True And modPublic.FormVariables.CustomFluidDataInputType <> "DENSITY" Then
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.FormVariables.CompressibilityMin = 0 Then ConditionMask += 1
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.FormVariables.CompressibilityNorm = 0 Then ConditionMask += 2
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.FormVariables.CompressibilityMax = 0 Then ConditionMask += 4
             End If
-            If MsgCount <> 0 Then MsgText = "Z not entered." : MsgTextPDF = "No compressibility factor (Z) has been entered for custom gas at " & GetStateString(MsgCount) & ".  The Z values of [base gas] have been used." : AddMessage(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "Z not entered." : MsgTextPDF = "No compressibility factor (Z) has been entered for custom gas at " & GetStateString(ConditionMask) & ".  The Z values of [base gas] have been used." : AddMessage(MsgText, MsgTextPDF)
             ''Warnings with no Z entered (Gas, DENSITY input mode)
-            MsgCount = 0 : 'Already Did this use ORANGE meessage
-            If MsgCount <> 0 Then MsgText = "Z not entered." : MsgTextPDF = "No compressibility factor (Z) has been entered for custom gas at " & GetStateString(MsgCount) & ".  The Z values of air have been used." : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : 'Already Did this use ORANGE meessage
+            If ConditionMask <> 0 Then MsgText = "Z not entered." : MsgTextPDF = "No compressibility factor (Z) has been entered for custom gas at " & GetStateString(ConditionMask) & ".  The Z values of air have been used." : AddMessage(MsgText, MsgTextPDF)
             ''Warnings with No viscosity entered with custom gas property choice.
-            MsgCount = 0 : 'TURNED OFF
-            If MsgCount <> 0 Then MsgText = "Viscosity not entered." : MsgTextPDF = "No viscosity has been entered for custom fluid at " & GetStateString(MsgCount) & ".  The viscosity values of [base fluid] have been used" : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : 'TURNED OFF
+            If ConditionMask <> 0 Then MsgText = "Viscosity not entered." : MsgTextPDF = "No viscosity has been entered for custom fluid at " & GetStateString(ConditionMask) & ".  The viscosity values of [base fluid] have been used" : AddMessage(MsgText, MsgTextPDF)
             ''Warnings with No viscosity entered with custom gas property choice.
-            MsgCount = 0 : 'Already Did this use ORANGE meessage
-            If MsgCount <> 0 Then MsgText = "Viscosity not entered." : MsgTextPDF = "No viscosity has been entered for custom fluid at " & GetStateString(MsgCount) & ".  The viscosity values of air have been used." : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : 'Already Did this use ORANGE meessage
+            If ConditionMask <> 0 Then MsgText = "Viscosity not entered." : MsgTextPDF = "No viscosity has been entered for custom fluid at " & GetStateString(ConditionMask) & ".  The viscosity values of air have been used." : AddMessage(MsgText, MsgTextPDF)
             ''Warnings with No viscosity entered with custom liquid property choice.
-            MsgCount = 0 : 'Already Did this use ORANGE meessage
-            If MsgCount <> 0 Then MsgText = "Viscosity not entered." : MsgTextPDF = "No viscosity has been entered for custom fluid at " & GetStateString(MsgCount) & ".  The viscosity values of water have been used." : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : 'Already Did this use ORANGE meessage
+            If ConditionMask <> 0 Then MsgText = "Viscosity not entered." : MsgTextPDF = "No viscosity has been entered for custom fluid at " & GetStateString(ConditionMask) & ".  The viscosity values of water have been used." : AddMessage(MsgText, MsgTextPDF)
             'Warning for Incompatible values entered for K in 'properties tab for custom gas property fieldsets and/or Compressible Flow GC.Coefficients tab entry fields.
-            MsgCount = 0 : If modPublic.FormVariables.CustomFluidProperties = True And modPublic.FormVariables.FluidMedium = "Gas" Then
+            ConditionMask = 0 : If modPublic.FormVariables.CustomFluidProperties = True And modPublic.FormVariables.FluidMedium = "Gas" Then
                 ' A ratio of specific heats at or below 1 is flagged only for custom gas
                 ' properties.
-                If modPublic.FormVariables.SpecificHeatRatio <= 1 Then MsgCount += 1
+                If modPublic.FormVariables.SpecificHeatRatio <= 1 Then ConditionMask += 1
             End If
-            If MsgCount <> 0 Then MsgText = "The value for k(Cp/Cv) must be above 1" : MsgTextPDF = "The value for k(Cp/Cv) must be above 1" : AddWarning(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "The value for k(Cp/Cv) must be above 1" : MsgTextPDF = "The value for k(Cp/Cv) must be above 1" : AddWarning(MsgText, MsgTextPDF)
             'Seawater 'information' warning (3.5% salinity value)
-            MsgCount = 0 : If m_FluidCode = 1 Then MsgCount += 1
-            If MsgCount <> 0 Then MsgText = "Seawater Salinity = 3.5%" : MsgTextPDF = "Seawater properties estimated assuming a salinity of 3.5%." : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If m_FluidCode = 1 Then ConditionMask += 1
+            If ConditionMask <> 0 Then MsgText = "Seawater Salinity = 3.5%" : MsgTextPDF = "Seawater properties estimated assuming a salinity of 3.5%." : AddMessage(MsgText, MsgTextPDF)
             ''presets FLUID chosen but custom properites box is also checked (add msg reminding user that he is no longer using presets / default values assigned for selected fluid preset
-            MsgCount = 0 : If m_FluidCode = 2 And modPublic.FormVariables.CustomFluidProperties = False Then MsgCount += 1
-            If MsgCount <> 0 Then MsgText = "Typical fluid properties used." : MsgTextPDF = "Fluid properties estimated using typical compositions for a fluid of this type." : AddMessage(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If m_FluidCode = 2 And modPublic.FormVariables.CustomFluidProperties = False Then ConditionMask += 1
+            If ConditionMask <> 0 Then MsgText = "Typical fluid properties used." : MsgTextPDF = "Fluid properties estimated using typical compositions for a fluid of this type." : AddMessage(MsgText, MsgTextPDF)
             'Temp Min/Max Warnings with custom material (grade only)
-            MsgCount = 0 : If modPublic.FormVariables.PipeMaterial <> "Other" And modPublic.FormVariables.PrimaryMaterial = "Other" Then
+            ConditionMask = 0 : If modPublic.FormVariables.PipeMaterial <> "Other" And modPublic.FormVariables.PrimaryMaterial = "Other" Then
                 ' Temperatures go through ConvertToR before they are compared, so m_TempMin and
                 ' m_TempMax are read in the same scale.
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) > m_TempMax Then MsgCount += 1
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) > m_TempMax Then MsgCount += 2
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) > m_TempMax Then MsgCount += 4
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) > m_TempMax Then ConditionMask += 1
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) > m_TempMax Then ConditionMask += 2
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) > m_TempMax Then ConditionMask += 4
             End If
-            If MsgCount <> 0 Then MsgText = "High Temperature at " & GetStateString(MsgCount) : MsgTextPDF = "Temperature at " & GetStateString(MsgCount) & " exceeds the maximum allowed for this material per ASTM B31.3." : AddMessage(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "High Temperature at " & GetStateString(ConditionMask) : MsgTextPDF = "Temperature at " & GetStateString(ConditionMask) & " exceeds the maximum allowed for this material per ASTM B31.3." : AddMessage(MsgText, MsgTextPDF)
             'Temp max warning with custom material (custom material property fieldset)
-            MsgCount = 0 : Dim ErrorTemperature As String = "" : If modPublic.FormVariables.PipeMaterial = "Other" Or modPublic.FormVariables.PrimaryMaterial = "Other" Then
+            ConditionMask = 0 : Dim ErrorTemperature As String = "" : If modPublic.FormVariables.PipeMaterial = "Other" Or modPublic.FormVariables.PrimaryMaterial = "Other" Then
                 ' Later lines overwrite ErrorTemperature, so when several conditions are too hot
                 ' the message quotes the last one that failed, Max before Norm before Min.
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) > m_TempMax Then MsgCount += 1 : ErrorTemperature = modPublic.FormVariables.TemperatureMin
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) > m_TempMax Then MsgCount += 2 : ErrorTemperature = modPublic.FormVariables.TemperatureNorm
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) > m_TempMax Then MsgCount += 4 : ErrorTemperature = modPublic.FormVariables.TemperatureMax
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) > m_TempMax Then ConditionMask += 1 : ErrorTemperature = modPublic.FormVariables.TemperatureMin
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) > m_TempMax Then ConditionMask += 2 : ErrorTemperature = modPublic.FormVariables.TemperatureNorm
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) > m_TempMax Then ConditionMask += 4 : ErrorTemperature = modPublic.FormVariables.TemperatureMax
             End If
             ' ErrorTemperature holds the raw form value in the user's own units, not the converted
             ' one used in the comparison.
-            If MsgCount <> 0 Then MsgText = "High Temperature at " & GetStateString(MsgCount) : MsgTextPDF = "High Temperature at " & GetStateString(MsgCount) & ".  Make certain your custom material can withstand temperature of " & ErrorTemperature & " or above." : AddMessage(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "High Temperature at " & GetStateString(ConditionMask) : MsgTextPDF = "High Temperature at " & GetStateString(ConditionMask) & ".  Make certain your custom material can withstand temperature of " & ErrorTemperature & " or above." : AddMessage(MsgText, MsgTextPDF)
             'Temp min warning with custom material (grade only)
-            MsgCount = 0 : If modPublic.FormVariables.PipeMaterial <> "Other" And modPublic.FormVariables.PrimaryMaterial = "Other" Then
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) < m_TempMin Then MsgCount += 1
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) < m_TempMin Then MsgCount += 2
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) < m_TempMin Then MsgCount += 4
+            ConditionMask = 0 : If modPublic.FormVariables.PipeMaterial <> "Other" And modPublic.FormVariables.PrimaryMaterial = "Other" Then
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) < m_TempMin Then ConditionMask += 1
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) < m_TempMin Then ConditionMask += 2
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) < m_TempMin Then ConditionMask += 4
             End If
-            If MsgCount <> 0 Then MsgText = "Low Temperature at " & GetStateString(MsgCount) : MsgTextPDF = "Temperature at " & GetStateString(MsgCount) & " below the minimum allowed for this material per ASTM B31.3" : AddMessage(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "Low Temperature at " & GetStateString(ConditionMask) : MsgTextPDF = "Temperature at " & GetStateString(ConditionMask) & " below the minimum allowed for this material per ASTM B31.3" : AddMessage(MsgText, MsgTextPDF)
             'Temp min warning with custom material (custom material property fieldset)
-            MsgCount = 0 : ErrorTemperature = "" : If modPublic.FormVariables.PipeMaterial = "Other" Or modPublic.FormVariables.PrimaryMaterial = "Other" Then
+            ConditionMask = 0 : ErrorTemperature = "" : If modPublic.FormVariables.PipeMaterial = "Other" Or modPublic.FormVariables.PrimaryMaterial = "Other" Then
                 ' These run from Max down to Min, so when several conditions are too cold
                 ' ErrorTemperature ends up holding the lowest one tested, which is Min when it
                 ' fails.
-                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) < m_TempMin Then MsgCount += 4 : ErrorTemperature = modPublic.FormVariables.TemperatureMax
-                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) < m_TempMin Then MsgCount += 2 : ErrorTemperature = modPublic.FormVariables.TemperatureNorm
-                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) < m_TempMin Then MsgCount += 1 : ErrorTemperature = modPublic.FormVariables.TemperatureMin
+                If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMax) < m_TempMin Then ConditionMask += 4 : ErrorTemperature = modPublic.FormVariables.TemperatureMax
+                If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureNorm) < m_TempMin Then ConditionMask += 2 : ErrorTemperature = modPublic.FormVariables.TemperatureNorm
+                If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso modPublic.ConvertToR(modPublic.FormVariables.TemperatureMin) < m_TempMin Then ConditionMask += 1 : ErrorTemperature = modPublic.FormVariables.TemperatureMin
             End If
-            If MsgCount <> 0 Then MsgText = "Low Temperature at " & GetStateString(MsgCount) : MsgTextPDF = "Low Temperature at " & GetStateString(MsgCount) & ".  Make certain your custom material can withstand temperature of " & ErrorTemperature & " or below." : AddMessage(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "Low Temperature at " & GetStateString(ConditionMask) : MsgTextPDF = "Low Temperature at " & GetStateString(ConditionMask) & ".  Make certain your custom material can withstand temperature of " & ErrorTemperature & " or below." : AddMessage(MsgText, MsgTextPDF)
             'Gas and Liquid State Notice (Error 50/51)
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error50 Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error50 Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error50 Then MsgCount += 4
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error50 Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error50 Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error50 Then ConditionMask += 4
             ' The state notices ignore the state-error skip on purpose, since they are the checks
             ' that report those errors.
-            If MsgCount <> 0 Then MsgText = "Inlet conditions indicate liquid is vaporized." : MsgTextPDF = "Fluid will be in a gaseous state at " & GetStateString(MsgCount) & " conditions.  Please check your values and units for temperature and pressure, or customize the fluid properties." : AddWarning(MsgText, MsgTextPDF)
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error51 Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error51 Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error51 Then MsgCount += 4
-            If MsgCount <> 0 Then MsgText = "Inlet conditions indicate liquid is frozen." : MsgTextPDF = "Fluid will be in a solid state at " & GetStateString(MsgCount) & " conditions.  Please check your values and units for temperature and pressure, or customize the fluid properties." : AddWarning(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "Inlet conditions indicate liquid is vaporized." : MsgTextPDF = "Fluid will be in a gaseous state at " & GetStateString(ConditionMask) & " conditions.  Please check your values and units for temperature and pressure, or customize the fluid properties." : AddWarning(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error51 Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error51 Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error51 Then ConditionMask += 4
+            If ConditionMask <> 0 Then MsgText = "Inlet conditions indicate liquid is frozen." : MsgTextPDF = "Fluid will be in a solid state at " & GetStateString(ConditionMask) & " conditions.  Please check your values and units for temperature and pressure, or customize the fluid properties." : AddWarning(MsgText, MsgTextPDF)
             Dim FlowUnits As String
             ' Standard flow units are checked first, so they win if both flags are set; "s" or "n"
             ' is put in front of the flow unit text.
@@ -376,25 +374,25 @@ Public Class clsResults
                 Next
             End If
             'Error54 (gas in liquid form)
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error54 Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error54 Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error54 Then MsgCount += 4
-            If MsgCount <> 0 Then MsgText = "Inlet conditions indicate gas is in liquid form." : MsgTextPDF = "Fluid will be in a liquid state at  " & GetStateString(MsgCount) & " conditions.  Please check your values and units for temperature and pressure, or customize the fluid properties." : AddWarning(MsgText, MsgTextPDF)
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error54 Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error54 Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error54 Then ConditionMask += 4
+            If ConditionMask <> 0 Then MsgText = "Inlet conditions indicate gas is in liquid form." : MsgTextPDF = "Fluid will be in a liquid state at  " & GetStateString(ConditionMask) & " conditions.  Please check your values and units for temperature and pressure, or customize the fluid properties." : AddWarning(MsgText, MsgTextPDF)
             'Error55 (dP Exceeds inlet pressure when converting to PSIA)
-            MsgCount = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error55 Then MsgCount += 1
-            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error55 Then MsgCount += 2
-            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error55 Then MsgCount += 4
+            ConditionMask = 0 : If frmMain.RequiredInputsForSubCalcs(Condition.Min) = True AndAlso .Min.Error55 Then ConditionMask += 1
+            If frmMain.RequiredInputsForSubCalcs(Condition.Norm) = True AndAlso .Norm.Error55 Then ConditionMask += 2
+            If frmMain.RequiredInputsForSubCalcs(Condition.Max) = True AndAlso .Max.Error55 Then ConditionMask += 4
             ' The Err55 figures are built with CStr, not FormatNumber, so they show full
             ' precision.
-            If MsgCount <> 0 Then MsgText = "DP exceeds inlet pressure." : MsgTextPDF = "DP exceeds inlet pressure at  " & GetStateString(MsgCount) & " conditions.  Max inlet flow is " & GetErr55MaxFlowString(MsgCount) & " at this inlet pressure." : AddWarning(MsgText, MsgTextPDF)
+            If ConditionMask <> 0 Then MsgText = "DP exceeds inlet pressure." : MsgTextPDF = "DP exceeds inlet pressure at  " & GetStateString(ConditionMask) & " conditions.  Max inlet flow is " & GetErr55MaxFlowString(ConditionMask) & " at this inlet pressure." : AddWarning(MsgText, MsgTextPDF)
         End With
     End Sub
     ''' <summary>
     ''' Turns the Min = 1, Norm = 2, Max = 4 bit sum into its label, so 6 gives "(Norm) and (Max)";
     ''' 0 or any value outside 1 to 7 gives an empty string.
     ''' </summary>
-    Private Function GetStateString(ByVal State As Integer) As String
-        Select Case State
+    Private Function GetStateString(ByVal ConditionMask As Integer) As String
+        Select Case ConditionMask
             Case 1 : Return "(Min)"
             Case 2 : Return "(Norm)"
             Case 3 : Return "(Min) and (Norm)"
@@ -409,18 +407,18 @@ Public Class clsResults
     ''' Uses the same Min = 1, Norm = 2, Max = 4 bit sum as GetStateString; values outside 1 to 7
     ''' give an empty string.
     ''' </summary>
-    Private Function GetErr55MaxFlowString(ByVal State As Integer) As String
-        Dim TestMin As String = "(" + CStr(modPublic.Results.Min.Err55MaxFlow) + ")"
-        Dim TestNorm As String = "(" + CStr(modPublic.Results.Norm.Err55MaxFlow) + ")"
-        Dim TestMax As String = "(" + CStr(modPublic.Results.Max.Err55MaxFlow) + ")"
-        Select Case State
-            Case 1 : Return TestMin
-            Case 2 : Return TestNorm
-            Case 3 : Return TestMin + " and " + TestNorm
-            Case 4 : Return TestMax
-            Case 5 : Return TestMin + " and " + TestMax
-            Case 6 : Return TestNorm + " and " + TestMax
-            Case 7 : Return TestMin + ", " + TestNorm + ", and " + TestMax
+    Private Function GetErr55MaxFlowString(ByVal ConditionMask As Integer) As String
+        Dim MinFlowText As String = "(" + CStr(modPublic.Results.Min.Err55MaxFlow) + ")"
+        Dim NormFlowText As String = "(" + CStr(modPublic.Results.Norm.Err55MaxFlow) + ")"
+        Dim MaxFlowText As String = "(" + CStr(modPublic.Results.Max.Err55MaxFlow) + ")"
+        Select Case ConditionMask
+            Case 1 : Return MinFlowText
+            Case 2 : Return NormFlowText
+            Case 3 : Return MinFlowText + " and " + NormFlowText
+            Case 4 : Return MaxFlowText
+            Case 5 : Return MinFlowText + " and " + MaxFlowText
+            Case 6 : Return NormFlowText + " and " + MaxFlowText
+            Case 7 : Return MinFlowText + ", " + NormFlowText + ", and " + MaxFlowText
             Case Else : Return ""
         End Select
     End Function
@@ -546,26 +544,26 @@ Public Class clsResults
     ''' early and leaves the previous limits.
     ''' </summary>
     Private Sub FindBetaLimits()
-        Dim TempGeom As String = "" : Dim Temp = New LE_Calc_D : Dim D As Single = Temp.D : Dim D_In As Single
+        Dim SeriesKey As String = "" : Dim D As Single = New LE_Calc_D().D : Dim D_In As Single
         ' D is converted from mm to inches when needed, for example 254 mm becomes 10 in.
         If modPublic.FormVariables.PipeUnits = "mm" Then D_In = D / 25.4 Else D_In = D
         Select Case modPublic.FormVariables.MeterSeries
-            Case "Classical (SSL)" : TempGeom = "SSL"
-            Case "Nozzle (SSM)" : TempGeom = "SSM"
-            Case "Gemini" : TempGeom = "Gemini"
+            Case "Classical (SSL)" : SeriesKey = "SSL"
+            Case "Nozzle (SSM)" : SeriesKey = "SSM"
+            Case "Gemini" : SeriesKey = "Gemini"
             Case Else : Exit Sub
         End Select
         If DB.NonPitotProperties IsNot Nothing Then
             For I = 0 To DB.NonPitotProperties.GetUpperBound(0)
-                If DB.NonPitotProperties(I).Name = TempGeom Then
+                If DB.NonPitotProperties(I).Name = SeriesKey Then
                     m_BetaMax = DB.NonPitotProperties(I).Limit_BetaMax
                     m_BetaMin = DB.NonPitotProperties(I).Limit_BetaMin
                     Exit For
                 End If
             Next
         End If
-        If modPublic.DEBUGFLAG Then modPublic.Results.DebugListAdd("Results", "Constants Beta Min", modPublic.Condition.None, TempGeom, CStr(m_BetaMin))
-        If modPublic.DEBUGFLAG Then modPublic.Results.DebugListAdd("Results", "Constants Beta Max", modPublic.Condition.None, TempGeom, CStr(m_BetaMax))
+        If modPublic.DEBUGFLAG Then modPublic.Results.DebugListAdd("Results", "Constants Beta Min", modPublic.Condition.None, SeriesKey, CStr(m_BetaMin))
+        If modPublic.DEBUGFLAG Then modPublic.Results.DebugListAdd("Results", "Constants Beta Max", modPublic.Condition.None, SeriesKey, CStr(m_BetaMax))
     End Sub
 #End Region
 End Class

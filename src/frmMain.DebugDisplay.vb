@@ -9,7 +9,7 @@ Partial Public Class frmMain
     Private Sub ShowDebug()
         Dim DebugText As New System.Text.StringBuilder
         If Results.DebugList IsNot Nothing Then
-            For Each Row As clsResults.List In Results.DebugList
+            For Each Row As clsResults.DebugEntry In Results.DebugList
                 DebugText.AppendLine(Row.Routine & vbTab & Row.EQnumber & vbTab & If(Row.FlowCondition = Condition.None, "", Row.FlowCondition.ToString) & vbTab & Row.Description & vbTab & Row.Result)
             Next
         End If

@@ -13,7 +13,7 @@ Module modFindEquation
         Dim CalculationType As eCalculationType
         Dim FluidMedium As eFluidMedium
         Dim DensityType As eDensityType
-        Dim UnitType As Integer
+        Dim UnitType As eRateUnits
         Dim Volume As Boolean
         Dim j As Integer
         Dim StdNor As Boolean
@@ -43,7 +43,6 @@ Module modFindEquation
                 FluidMedium = eFluidMedium.Steam
         End Select
 
-        j = 0
         ' Exit For leaves j on the first row whose Units matches the selected flow unit.
         For j = 0 To DB.FlowParameters.GetUpperBound(0)
             If DB.FlowParameters(j).Units = FormVariables.UnitsFlow Then Exit For
@@ -55,11 +54,11 @@ Module modFindEquation
         ' UnitType 0 is mass, 1 is actual volume and 2 is standard or normal volume. Volume is
         ' tested first, so mass units ignore the standard and normal flags.
         If Volume = False Then
-            UnitType = 0
+            UnitType = eRateUnits.Mass
         ElseIf StdNor = False Then
-            UnitType = 1
+            UnitType = eRateUnits.VolActual
         Else
-            UnitType = 2
+            UnitType = eRateUnits.VolStandard
         End If
 
         ' Any other input type leaves DensityType at Density (enum value 0). This value is only
@@ -79,22 +78,22 @@ Module modFindEquation
             Select Case FluidMedium
                 Case eFluidMedium.Liquid
                     Select Case UnitType
-                        Case 0
+                        Case eRateUnits.Mass
                             FindEquation = 1
-                        Case 1
+                        Case eRateUnits.VolActual
                             FindEquation = 2
-                        Case 2
+                        Case eRateUnits.VolStandard
                             FindEquation = 3
                     End Select
 
                 ' Gas and Steam share equations 4 to 6.
                 Case Else
                     Select Case UnitType
-                        Case 0
+                        Case eRateUnits.Mass
                             FindEquation = 4
-                        Case 1
+                        Case eRateUnits.VolActual
                             FindEquation = 5
-                        Case 2
+                        Case eRateUnits.VolStandard
                             FindEquation = 6
                     End Select
             End Select
@@ -108,20 +107,20 @@ Module modFindEquation
                     Select Case DensityType
                         Case eDensityType.Density
                             Select Case UnitType
-                                Case 0
+                                Case eRateUnits.Mass
                                     FindEquation = 1
-                                Case 1
+                                Case eRateUnits.VolActual
                                     FindEquation = 7
-                                Case 2
+                                Case eRateUnits.VolStandard
                                     FindEquation = 8
                             End Select
                         Case eDensityType.SG
                             Select Case UnitType
-                                Case 0
+                                Case eRateUnits.Mass
                                     FindEquation = 9
-                                Case 1
+                                Case eRateUnits.VolActual
                                     FindEquation = 2
-                                Case 2
+                                Case eRateUnits.VolStandard
                                     FindEquation = 3
                             End Select
                     End Select
@@ -129,29 +128,29 @@ Module modFindEquation
                     Select Case DensityType
                         Case eDensityType.Density
                             Select Case UnitType
-                                Case 0
+                                Case eRateUnits.Mass
                                     FindEquation = 4
-                                Case 1
+                                Case eRateUnits.VolActual
                                     FindEquation = 5
-                                Case 2
+                                Case eRateUnits.VolStandard
                                     FindEquation = 10
                             End Select
                         Case eDensityType.SG
                             Select Case UnitType
-                                Case 0
+                                Case eRateUnits.Mass
                                     FindEquation = 11
-                                Case 1
+                                Case eRateUnits.VolActual
                                     FindEquation = 12
-                                Case 2
+                                Case eRateUnits.VolStandard
                                     FindEquation = 6
                             End Select
                         Case eDensityType.MW
                             Select Case UnitType
-                                Case 0
+                                Case eRateUnits.Mass
                                     FindEquation = 13
-                                Case 1
+                                Case eRateUnits.VolActual
                                     FindEquation = 14
-                                Case 2
+                                Case eRateUnits.VolStandard
                                     FindEquation = 15
                             End Select
                     End Select
@@ -209,7 +208,7 @@ Module modFindEquation
 
         End Select
 
-        Dim j As Integer = 0
+        Dim j As Integer
         For j = 0 To DB.FlowParameters.GetUpperBound(0)
             If DB.FlowParameters(j).Units = FormVariables.UnitsFlow Then Exit For
         Next

@@ -82,7 +82,7 @@ Module modPublic
         Next
     End Function
     Function ConvertToPSIA(ByVal Value As Single) As Single
-        Dim DeltaP As Single, ReturnValue As Single
+        Dim GaugeOffset As Single, ReturnValue As Single
         'Handle Gauge Pressure Conversion First
         If FormVariables.PressureGauge = True Then
             ' In gauge mode the base pressure is first expressed in the selected pressure units,
@@ -90,23 +90,23 @@ Module modPublic
             ' Metric base pressure is in kPa and is divided by 6.89475728 to bring it to psi
             ' first. Example: if C5 is 1 and the base pressure is 14.696 psi, a reading of 100
             ' becomes 114.696 psia.
-            DeltaP = FormVariables.BasePressure
+            GaugeOffset = FormVariables.BasePressure
             If FormVariables.BaseUnitSelection = "Metric" Then
                 For i As Integer = 0 To DB.PressureParameters.GetUpperBound(0)
                     If FormVariables.UnitsPressure = DB.PressureParameters(i).Units Then
-                        DeltaP = DeltaP / DB.PressureParameters(i).C5 / 6.89475728   'convert back to PSI
+                        GaugeOffset = GaugeOffset / DB.PressureParameters(i).C5 / 6.89475728   'convert back to PSI
                         Exit For
                     End If
                 Next
             Else
                 For i As Integer = 0 To DB.PressureParameters.GetUpperBound(0)
                     If FormVariables.UnitsPressure = DB.PressureParameters(i).Units Then
-                        DeltaP = DeltaP / DB.PressureParameters(i).C5
+                        GaugeOffset = GaugeOffset / DB.PressureParameters(i).C5
                         Exit For
                     End If
                 Next
             End If
-            Value = Value + DeltaP
+            Value = Value + GaugeOffset
         End If
 
         'Handle absolute pressures
@@ -220,7 +220,7 @@ Module modPublic
     End Function
 
     Public MW_WATER As Single
-    Private m_Zc_water As Single, m_Tc_water As Single, m_Pc_water As Single, m_Acentric_water As Single, m_FlowCondition As Single
+    Private m_Zc_water As Single, m_Tc_water As Single, m_Pc_water As Single, m_Acentric_water As Single
     Sub GetWaterProperties()
         If DB.LiquidProperties Is Nothing = False Then
             For i As Integer = 0 To DB.LiquidProperties.GetUpperBound(0)
@@ -238,25 +238,24 @@ Module modPublic
         End If
     End Sub
     Function paf(Optional ByVal FlowCondition As Condition = Condition.Min) As Single
-        'Purpose     : Calculates base air pressure
+        'Purpose     : Returns the flowing air density
         'Calculated Properties: paf
-        m_FlowCondition = FlowCondition
-        Dim Z As New LE_Calc_Z(m_FlowCondition), myZ As Single = Z.Z
-        Dim Pflowing As Single, TBin_R As Single
-        Select Case m_FlowCondition
+        Dim Z As New LE_Calc_Z(FlowCondition), myZ As Single = Z.Z
+        Dim Pflowing As Single, Tflowing_R As Single
+        Select Case FlowCondition
             Case Condition.Min 'Minimum Conditions
                 Pflowing = ConvertToPSIA(FormVariables.PressureMin)
-                TBin_R = ConvertToR(FormVariables.TemperatureMin)
+                Tflowing_R = ConvertToR(FormVariables.TemperatureMin)
             Case Condition.Norm 'Normal Conditions
                 Pflowing = ConvertToPSIA(FormVariables.PressureNorm)
-                TBin_R = ConvertToR(FormVariables.TemperatureNorm)
+                Tflowing_R = ConvertToR(FormVariables.TemperatureNorm)
             Case Condition.Max 'Maximum Conditions
                 Pflowing = ConvertToPSIA(FormVariables.PressureMax)
-                TBin_R = ConvertToR(FormVariables.TemperatureMax)
+                Tflowing_R = ConvertToR(FormVariables.TemperatureMax)
         End Select
         ' Density from P·M / (R·T·Z), with P in psia and T in Rankine. The compressibility Z is
-        ' built from m_FlowCondition before the pressure and temperature are picked.
-        Return Pflowing * constMair / (constR0 * TBin_R * myZ)
+        ' built from FlowCondition before the pressure and temperature are picked.
+        Return Pflowing * constMair / (constR0 * Tflowing_R * myZ)
     End Function
 
     Function FormatNumber(ByVal Value As Single) As String
@@ -291,7 +290,7 @@ Module modPublic
         'Case ".000000000005427" converted correctly to 0.00000000000
         ' 543e-12
         'Case "12350000000000" converted correctly to 1.235e+13
-        Dim x As String, Exponent As String, i As Integer
+        Dim x As String, DigitChar As String, i As Integer
         Dim xl As Integer, Ipos As Integer, Num As Decimal
 
         'On Error defaults number to zero
@@ -313,8 +312,8 @@ Module modPublic
         ElseIf Num < 1 Then
             xl = x.Length
             For i = 1 To xl
-                Exponent = Mid(x, i, 1)
-                If Exponent <> "0" And Exponent <> "." Then Exit For
+                DigitChar = Mid(x, i, 1)
+                If DigitChar <> "0" And DigitChar <> "." Then Exit For
             Next
             ' For a value below 1, i stops at the first digit that is neither "0" nor ".", so
             ' Digits + i - Ipos - 1 decimals keep Digits significant figures. Example: "0.0012345"
@@ -379,7 +378,7 @@ ErrHandler:
     End Function
 
     Function CalcLiquidPv(ByVal FlowingCondition As Condition) As Single
-        'Purpose     : Calculates Density
+        'Purpose     : Returns the vapour pressure in psi
         'Calculated Properties: Pf, pv
         Dim ofWater As clsSteam, TKf As Single, PPSIA As Single, Pv_A As Single, Pv_B As Single, Pv_C As Single, Pv_D As Single, Pv_E As Single, TRf As Single, PvFluid As Single
         If IsWater() Then
@@ -522,9 +521,9 @@ ErrHandler:
 
 #End Region
 
-    Function CheckZeroFlowInput(ByVal m_condition As Condition) As Boolean
+    Function CheckZeroFlowInput(ByVal FlowCondition As Condition) As Boolean
         Dim Qin As Single
-        Select Case m_condition
+        Select Case FlowCondition
             Case Condition.Min
                 Qin = FormVariables.FlowMin
             Case Condition.Norm
