@@ -56,10 +56,10 @@ Public Class LE_Calc_Ain
         Else
 
             Dim Df_Pipe As Single
-            Dim DpfObject As LE_Calc_Df_Pipe
-            DpfObject = New LE_Calc_Df_Pipe(m_Condition)
+            Dim DfPipeObject As LE_Calc_Df_Pipe
+            DfPipeObject = New LE_Calc_Df_Pipe(m_Condition)
 
-            Df_Pipe = DpfObject.Df
+            Df_Pipe = DfPipeObject.Df
 
             ' Example: Df_Pipe = 12 with C6() = 1 gives pi * 144 / 576 ≈ 0.785.
             m_Ain = (Math.PI * Df_Pipe ^ 2 * C6() ^ 2) / (4 * 144)

@@ -91,7 +91,6 @@ Public Class LE_Calc_Alpha
         '******************************************************************
         ' Get values from DB if a material other than OTHER
         '******************************************************************
-        strMaterial = FormVariables.PipeMaterial
         ' The material check ignores case through UCase. OTHER with a nonzero custom factor skips
         ' the lookup and leaves m_AlphaPipe unchanged.
         If UCase(strMaterial) <> "OTHER" Or (UCase(strMaterial) = "OTHER" And FormVariables.CustomPIPE_MaterialThermalExpFactor = 0) Then

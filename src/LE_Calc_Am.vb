@@ -163,14 +163,14 @@ Public Class LE_Calc_Am
         Dim Rwf As Single
         Dim hf As Single
         Dim Df_Pipe As Single
-        Dim Df_Orifice As Single
-        Dim Dpf_Orifice As Single
+        Dim FaD_Pipe As Single
+        Dim Fad_Primary As Single
         Dim D As Single
 
-        Dim DpfObject As LE_Calc_Df_Pipe
-        DpfObject = New LE_Calc_Df_Pipe(m_Condition)
+        Dim DfPipeObject As LE_Calc_Df_Pipe
+        DfPipeObject = New LE_Calc_Df_Pipe(m_Condition)
 
-        Df_Pipe = DpfObject.Df
+        Df_Pipe = DfPipeObject.Df
 
         Select Case FormVariables.MeterType
             Case "Coin Segmented Wedge"
@@ -178,8 +178,8 @@ Public Class LE_Calc_Am
                 Dim FaObject As LE_Calc_Fa
                 FaObject = New LE_Calc_Fa(m_Condition)
 
-                Df_Orifice = CSng(FaObject.FaD_Pipe)
-                Dpf_Orifice = CSng(FaObject.Fad_Primary)
+                FaD_Pipe = CSng(FaObject.FaD_Pipe)
+                Fad_Primary = CSng(FaObject.Fad_Primary)
 
                 Dim DPipeObject As LE_Calc_D
                 DPipeObject = New LE_Calc_D
@@ -195,14 +195,14 @@ Public Class LE_Calc_Am
                     Case "Coin-6 (R=0.7)" : m_h = CSng(0.7 * D)
                 End Select
 
-                ' This needs 2 * Dpf_Orifice^2 >= Df_Orifice^2; otherwise Sqrt returns NaN and hf
+                ' This needs 2 * Fad_Primary^2 >= FaD_Pipe^2; otherwise Sqrt returns NaN and hf
                 ' becomes NaN.
-                hf = CSng(Df_Pipe - Math.Sqrt(2 * Dpf_Orifice ^ 2 - Df_Orifice ^ 2) * (D - m_h))
+                hf = CSng(Df_Pipe - Math.Sqrt(2 * Fad_Primary ^ 2 - FaD_Pipe ^ 2) * (D - m_h))
 
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(hf))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(hf))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(hf))
-                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(Df_Orifice))
+                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(FaD_Pipe))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(D))
 
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", Condition.None, "h - Coin Height", CStr(m_h))

@@ -131,11 +131,11 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 				'Steps:
 				'3.4.1 - exact Venturi sizing : d = D / Beta
 				'd = D / beta
-				Dim C2 As New LE_Calc_D  ' only used for Venturi Exact Sizing
+				Dim DObject As New LE_Calc_D  ' only used for Venturi Exact Sizing
 				' Beta = bore / pipe, e.g. d = 2.0 and D = 4.0 give 0.5.
-				Dim D As Single = C2.D
-				Dim C1 As New LE_Calc_diameter(Condition.Norm)
-				Dim d_Bore As Single = C1.d
+				Dim D As Single = DObject.D
+				Dim DiameterObject As New LE_Calc_diameter(Condition.Norm)
+				Dim d_Bore As Single = DiameterObject.d
 				'Venturi Exact SizingBeta
 				m_Beta = d_Bore / D
 
@@ -155,11 +155,11 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 				'Step 1:  Beta = sqrt(1.2732395447*(daKp/D))
 				' The equation for D is shown in Section 3.2 (see Equation 3.2.2)
 
-				Dim C2 As New LE_Calc_D 'Pitot 
-				Dim D As Single = C2.D
+				Dim DObject As New LE_Calc_D 'Pitot 
+				Dim D As Single = DObject.D
 
-				Dim P_Series_Ellipse As String = ""
-				Dim P_Sensor_Size As String = ""
+				Dim PitotType As String = ""
+				Dim PitotSize As String = ""
 				' da stays 0 when no table row matches both type and size, which makes beta 0.
 				' Beta = sqrt(4/pi * da / (D * C6)), e.g. da = 1, D = 4, C6 = 1 gives about 0.564.
 				Dim da As Single
@@ -169,17 +169,17 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 				Select Case FormVariables.MeterSeries
 					' Round sensors are looked up as ANNULAR and AYR / ARYSS as ELLIPSE; other
 					' series leave the type empty.
-					Case "Ellipse" : P_Series_Ellipse = "ELLIPSE"
+					Case "Ellipse" : PitotType = "ELLIPSE"
 						'special case: we nomially would skip the search all together, this will search for the special case for Ellipse: 'Ref List
-					Case "Round" : P_Series_Ellipse = "ANNULAR"
-					Case "AYR / ARYSS" : P_Series_Ellipse = "ELLIPSE"
+					Case "Round" : PitotType = "ANNULAR"
+					Case "AYR / ARYSS" : PitotType = "ELLIPSE"
 					Case Else
 
 				End Select
 
 				Select Case FormVariables.MeterSensorSize
-					Case "1/2"" (12mm)" : P_Sensor_Size = "s1/2"
-					Case "7/8"" (22mm)" : P_Sensor_Size = "s7/8"
+					Case "1/2"" (12mm)" : PitotSize = "s1/2"
+					Case "7/8"" (22mm)" : PitotSize = "s7/8"
 					Case "1 1/4"" (32mm)"
 						If FormVariables.MeterSeries = "AYR / ARYSS" Then
 							'special case: we nomially would skip the search all together, we need to dertemin if the siz is ICS , if > 10" or 250 mm then a2 else a1
@@ -187,47 +187,42 @@ Public Class LE_Calc_Beta 'Calculated Beta 3 x 2
 							'special case: we nomially would skip the search all together: if ICS = then Type = AYR1 or if ICS > 10 then AYR2 ( user must be choose this option )
 							' ICS = or > than 10 in.  f >= 10 in then we use AYR2 or else AYR1 . On the mm , its >= 250 mm 
 
-							Dim size_Trans As Single
+							Dim Ayr_Ayrss_Application_limit As Single
 							' Sizes at or above 10 in or 250 mm use AYR2. Any other unit leaves
 							' the threshold at 0, so a non-negative numeric size picks AYR2.
 							Select Case FormVariables.PipeUnits
 								Case "in"
-									size_Trans = 10
+									Ayr_Ayrss_Application_limit = 10
 								Case "mm"
-									size_Trans = 250
+									Ayr_Ayrss_Application_limit = 250
 							End Select
 
-							P_Sensor_Size = "AYR1"
+							PitotSize = "AYR1"
 							' A non-numeric nominal size keeps AYR1.
 							If IsNumeric(FormVariables.PipeNominalSize) Then
-								If FormVariables.PipeNominalSize < size_Trans Then
-									P_Sensor_Size = "AYR1"
+								If FormVariables.PipeNominalSize < Ayr_Ayrss_Application_limit Then
+									PitotSize = "AYR1"
 								Else
-									P_Sensor_Size = "AYR2"
+									PitotSize = "AYR2"
 								End If
 							End If
 
 
 						Else
-							P_Sensor_Size = "s1 1/4"
+							PitotSize = "s1 1/4"
 						End If
-					Case "2 1/4"" (57mm)" : P_Sensor_Size = "s2 1/4"
-					Case "5/16"" (8mm)" : P_Sensor_Size = "s5/16"
-					Case "3/8"" (9mm)" : P_Sensor_Size = "s3/8"
-					Case "1"" (25mm)" : P_Sensor_Size = "s1"
+					Case "2 1/4"" (57mm)" : PitotSize = "s2 1/4"
+					Case "5/16"" (8mm)" : PitotSize = "s5/16"
+					Case "3/8"" (9mm)" : PitotSize = "s3/8"
+					Case "1"" (25mm)" : PitotSize = "s1"
 					Case Else
 
 				End Select
 
-				'convert the workingvalues 
-				If FormVariables.PipeUnits = "mm" Then
-					Dim D_inches As Single = D / 25.4  'convert pipe size to inches
-				End If
-
 				'Search for the pitot properties
 				If Not DB.PitotProperties Is Nothing Then
 					For i As Integer = 0 To DB.PitotProperties.GetUpperBound(0)
-						If P_Series_Ellipse = DB.PitotProperties(i).Type And P_Sensor_Size = DB.PitotProperties(i).Size Then
+						If PitotType = DB.PitotProperties(i).Type And PitotSize = DB.PitotProperties(i).Size Then
 							'da comes from the table
 							da = DB.PitotProperties(i).Kp_Diameter
 							Exit For

@@ -87,11 +87,11 @@ Public Class LE_Calc_Betaf
             Case "Venturi Exact Sizing", "Coin Exact Sizing"
                 ' Indexing with 0 gives the starting Kp before any beta is known.
                 Dim KpCalc As New LE_Calc_Kp(m_Condition)
-                Dim ReferencePressure = KpCalc(0) 'kp_Initial
+                Dim KpCurrent = KpCalc(0) 'kp_Initial
                 Dim Differance As Single 'Percent Difference between iterations
                 Dim Differance_betaf As Single 'Percent Difference between iterations
                 Dim Differance_Outer As Single 'Percent Difference between outer iterations
-                Dim AbsoluteDiffrence As Single 'Absolute Diffrence betwen iterations used to calculate percent difference
+                Dim CD As Single 'Discharge coefficient CD = A - B*Betaf^C from the current beta
                 Dim K As Integer
                 Dim i As Integer
                 ' FindABC must run before m_CD = m_A. With no matching row CD is 0, and the
@@ -100,9 +100,9 @@ Public Class LE_Calc_Betaf
                 ' 3.5.1.2
                 m_CD = m_A
                 ' β = (Kp²/(CD²+Kp²))^¼; Kp = 1 and CD = 1 give 0.5^0.25 ≈ 0.841.
-                m_Betaf = CSng(((ReferencePressure ^ 2) / ((m_CD ^ 2) + (ReferencePressure ^ 2))) ^ 0.25) 'for nonpitot tubes (initial guess)
+                m_Betaf = CSng(((KpCurrent ^ 2) / ((m_CD ^ 2) + (KpCurrent ^ 2))) ^ 0.25) 'for nonpitot tubes (initial guess)
                 If DEBUGFLAG Then Results.DebugListAdd("Betaf", "3.5.1.2", m_Condition, "Betaf - Initial", CStr(m_Betaf))
-                If DEBUGFLAG Then Results.DebugListAdd("Betaf", "3.5.1.2", m_Condition, "Kp", CStr(ReferencePressure))
+                If DEBUGFLAG Then Results.DebugListAdd("Betaf", "3.5.1.2", m_Condition, "Kp", CStr(KpCurrent))
                 If DEBUGFLAG Then Results.DebugListAdd("Betaf", "3.5.1.2", m_Condition, "m_CD", CStr(m_CD))
                 If DEBUGFLAG Then Results.DebugListAddSpace()
                 Dim BetafCorrected As Single ' the value to check with
@@ -110,10 +110,10 @@ Public Class LE_Calc_Betaf
                 For K = 1 To 20
                     ' This is CD = A − B·β^C from the current beta. The next line inverts it as β
                     ' = 1/((CD/Kp)²+1)^¼, the same form as the initial guess.
-                    AbsoluteDiffrence = CSng(m_A - (m_B * (m_Betaf ^ m_C)))
+                    CD = CSng(m_A - (m_B * (m_Betaf ^ m_C)))
 
                     ' next equation 3.5.1.2
-                    BetafCorrected = CSng(1 / (((AbsoluteDiffrence / ReferencePressure) ^ 2 + 1) ^ 0.25))
+                    BetafCorrected = CSng(1 / (((CD / KpCurrent) ^ 2 + 1) ^ 0.25))
                     'get % difference using betaf
                     Differance_betaf = Math.Abs(BetafCorrected - m_Betaf) / m_Betaf * 100.0F '% Difference
 
@@ -130,9 +130,9 @@ Public Class LE_Calc_Betaf
 
                         'inner and outer loop to caculate y and kp until they converge
                         ' Betaf / yi, Kp*y, and y 
-                        ' ReferencePressure = kp for initial guess
+                        ' KpCurrent = kp for initial guess
                         ' BetafCorrected = the last betaf value, m_Co
-                        Dim CDCorrected As Single 'the current value of cd
+                        Dim KpCorrected As Single 'the current value of Kp
 
                         Dim BetafFinished As Single ' the finished value of betaf (top of loop)
 
@@ -144,17 +144,17 @@ Public Class LE_Calc_Betaf
                             ' Results.KpFinal, which a Norm run writes, so their result depends on
                             ' Norm having been solved first.
                             If m_Condition = Condition.Norm Then
-                                CDCorrected = KpCalc(m_Betaf)
+                                KpCorrected = KpCalc(m_Betaf)
                             Else
-                                CDCorrected = Results.KpFinal
+                                KpCorrected = Results.KpFinal
                             End If
                             ' equation 3.5.1.2
-                            ' CDCorrected = Y ,  AbsoluteDiffrence = (A-(B*(mRecp_Betaf ^ C)))
-                            BetafCorrected = CSng(1 / (((AbsoluteDiffrence / CDCorrected) ^ 2 + 1) ^ 0.25))
+                            ' KpCorrected = Kp ,  CD = (A-(B*(m_Betaf ^ C)))
+                            BetafCorrected = CSng(1 / (((CD / KpCorrected) ^ 2 + 1) ^ 0.25))
 
                             ' The Kp loop stops as divergent when the percent change is not
                             ' smaller than the last recorded change, or is not a valid number. The
-                            ' AbsoluteDiffrence term stays fixed here and only Kp moves.
+                            ' CD term stays fixed here and only Kp moves.
                             Differance_Kp = Math.Abs(BetafCorrected - m_Betaf) / m_Betaf * 100.0F
                             m_Betaf = BetafCorrected
 
@@ -171,10 +171,10 @@ Public Class LE_Calc_Betaf
 
                         ' The last Kp becomes the reference for the next outer pass and is
                         ' published to KpFinal before the NaN check.
-                        ReferencePressure = CDCorrected ' last y*Kp
+                        KpCurrent = KpCorrected ' last y*Kp
 
-                        Results.KpFinal = ReferencePressure
-                        If Single.IsNaN(ReferencePressure) Then
+                        Results.KpFinal = KpCurrent
+                        If Single.IsNaN(KpCurrent) Then
                             Exit For
                         End If
 
@@ -182,7 +182,7 @@ Public Class LE_Calc_Betaf
                         ' start, with a 1e-5 percent threshold.
                         Differance_Kp = Math.Abs(BetafCorrected - BetafFinished) / BetafFinished * 100.0F '% Difference
                         If Differance_Kp < 0.00001 Then
-                            Results.KpFinal = ReferencePressure
+                            Results.KpFinal = KpCurrent
                             Exit For ' FLOW IS FINISHED
                         ElseIf (Differance_Outer > 0 And Differance_Kp >= Differance_Outer) Or Not IsValidNumber(Differance_Kp) Then
                             If DEBUGFLAG Then Results.DebugListAdd("Betaf", "", m_Condition, "Betaf iteration FAIL", CStr(0))
@@ -268,8 +268,7 @@ Public Class LE_Calc_Betaf
     ''' into Results.h.
     ''' </summary>
     Private Function Get_hf() As Single
-        Dim dfOrifice As Single
-        Dim mhf As Single
+        Dim hf As Single
         Dim m_Df_Pipe = (New LE_Calc_Df_Pipe(m_Condition)).Df
         Select Case FormVariables.MeterType
             Case "Coin Segmented Wedge"
@@ -295,25 +294,24 @@ Public Class LE_Calc_Betaf
                     Case "Coin-6 (R=0.7)"
                         m_h = CSng(0.7 * m_D)
                 End Select
-                ' dfOrifice = Df − √(2·Fad² − FaD²)·(D − h). The root is NaN when 2·Fad² < FaD².
-                dfOrifice = CSng(m_Df_Pipe - (Math.Sqrt(2 * (Fad_Primary ^ 2) - (FaD_Pipe ^ 2)) * (m_D - m_h)))
-                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(dfOrifice))
-                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(dfOrifice))
-                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(dfOrifice))
+                ' hf = Df − √(2·Fad² − FaD²)·(D − h). The root is NaN when 2·Fad² < FaD².
+                hf = CSng(m_Df_Pipe - (Math.Sqrt(2 * (Fad_Primary ^ 2) - (FaD_Pipe ^ 2)) * (m_D - m_h)))
+                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(hf))
+                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(hf))
+                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(hf))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(FaD_Pipe))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", m_Condition, "Coin orifice height", CStr(m_D))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.1", Condition.None, "h - Coin Height", CStr(m_h))
             Case "Coin Exact Sizing"
                 ' 3.2.2.2 - Eq 12
                 Dim mRwf As Single
-                dfOrifice = mRwf * m_Df_Pipe
-                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.2", m_Condition, "hf - Coin orifice height - exact sizing", CStr(dfOrifice))
+                hf = mRwf * m_Df_Pipe
+                If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.2", m_Condition, "hf - Coin orifice height - exact sizing", CStr(hf))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.2", m_Condition, "Rwf", CStr(mRwf))
                 If DEBUGFLAG Then Results.DebugListAdd("hf", "3.2.2.2", m_Condition, "Df", CStr(m_Df_Pipe))
         End Select
         If DEBUGFLAG Then Results.DebugListAddSpace()
-        mhf = CSng(dfOrifice)
-        Return mhf
+        Return hf
     End Function
 #End Region
 End Class

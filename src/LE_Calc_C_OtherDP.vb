@@ -56,10 +56,10 @@ Public Class LE_Calc_C_OtherDP
 
         Kp = KpObject.Kp(0)
 
-        Dim DpfObject As LE_Calc_Df_Pipe
-        DpfObject = New LE_Calc_Df_Pipe(m_Condition)
+        Dim DfPipeObject As LE_Calc_Df_Pipe
+        DfPipeObject = New LE_Calc_Df_Pipe(m_Condition)
 
-        Df_Pipe = DpfObject.Df
+        Df_Pipe = DfPipeObject.Df
 
         Dim DensityFactorObject As LE_Calc_DensityFactor
         DensityFactorObject = New LE_Calc_DensityFactor(m_Condition)
@@ -190,7 +190,7 @@ Public Class LE_Calc_C_OtherDP
                             ' Ycrit = Sqrt(k * (2 / (k + 1)) ^ ((k + 1) / (k - 1))). For k = 1.4:
                             ' 0.8333^6 ≈ 0.335, times 1.4 ≈ 0.469, square root ≈ 0.685.
                             Ycrit = (k + 1) / (k - 1)
-                            Ycrit = CSng(2 / (k + 1)) ^ Ycrit
+                            Ycrit = (2 / (k + 1)) ^ Ycrit
                             Ycrit = k * Ycrit
                             Ycrit = CSng(Math.Sqrt(Ycrit))
 
@@ -293,27 +293,27 @@ Public Class LE_Calc_C_OtherDP
     ''' </summary>
     Private Sub FindABC()
 
-        Dim Df As Single
-        Dim DfIn As Single
+        Dim Dpipe As Single
+        Dim Dpipe_in As Single
 
         Dim DObject As LE_Calc_D
         DObject = New LE_Calc_D
-        Df = DObject.D
+        Dpipe = DObject.D
 
         ' mm input is divided by 25.4 so that the range check always compares inches.
         If FormVariables.PipeUnits = "mm" Then
-            DfIn = CSng(Df / 25.4)
+            Dpipe_in = CSng(Dpipe / 25.4)
         Else
-            DfIn = Df
+            Dpipe_in = Dpipe
         End If
 
-        Dim [Type] As String
+        Dim NonPitotPropertiesName As String
 
-        [Type] = "COIN"
+        NonPitotPropertiesName = "COIN"
 
         If DB.NonPitotProperties IsNot Nothing Then
             For i As Int32 = 0 To DB.NonPitotProperties.GetUpperBound(0)
-                If DB.NonPitotProperties(i).Name = [Type] And DfIn > DB.NonPitotProperties(i).Limit_Dmin_Factor And DfIn < DB.NonPitotProperties(i).Limit_Dmax_Factor Then
+                If DB.NonPitotProperties(i).Name = NonPitotPropertiesName And Dpipe_in > DB.NonPitotProperties(i).Limit_Dmin_Factor And Dpipe_in < DB.NonPitotProperties(i).Limit_Dmax_Factor Then
                     m_ABC_A = DB.NonPitotProperties(i).Y_A
                     m_ABC_B = DB.NonPitotProperties(i).Y_B
                     m_ABC_C = DB.NonPitotProperties(i).Y_C
@@ -322,9 +322,9 @@ Public Class LE_Calc_C_OtherDP
             Next
         End If
 
-        If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "Constants Y_A", m_Condition, [Type], CStr(m_ABC_A))
-        If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "Constants Y_B", m_Condition, [Type], CStr(m_ABC_B))
-        If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "Constants Y_C", m_Condition, [Type], CStr(m_ABC_C))
+        If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "Constants Y_A", m_Condition, NonPitotPropertiesName, CStr(m_ABC_A))
+        If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "Constants Y_B", m_Condition, NonPitotPropertiesName, CStr(m_ABC_B))
+        If DEBUGFLAG Then Results.DebugListAdd("Y_OtherDP", "Constants Y_C", m_Condition, NonPitotPropertiesName, CStr(m_ABC_C))
 
     End Sub
 

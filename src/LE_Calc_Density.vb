@@ -135,7 +135,7 @@ Public Class LE_Calc_Density
     ''' </summary>
     Private Sub GasDensity()
 
-        Dim z, TempR, Pfa, base_z, base_mgas, mgas, Pba As Single
+        Dim z, TempR, Pfa, z_Input, base_mgas, mgas, Pba As Single
         Dim pressureType As String
         Dim pressureValue As Single
 
@@ -175,13 +175,13 @@ Public Class LE_Calc_Density
                     ' LE_Calc_Z.
                     Select Case m_Condition
                         Case modPublic.Condition.Min
-                            base_z = FormVariables.CompressibilityMin
+                            z_Input = FormVariables.CompressibilityMin
                         Case modPublic.Condition.Norm
-                            base_z = FormVariables.CompressibilityNorm
+                            z_Input = FormVariables.CompressibilityNorm
                         Case modPublic.Condition.Max
-                            base_z = FormVariables.CompressibilityMax
+                            z_Input = FormVariables.CompressibilityMax
                         Case modPublic.Condition.Base
-                            base_z = FormVariables.CompressibilityBase
+                            z_Input = FormVariables.CompressibilityBase
 
                     End Select
 
@@ -190,17 +190,17 @@ Public Class LE_Calc_Density
                     Dim pfaObject As New LE_Calc_Pfa(m_Condition)
                     Pfa = pfaObject.Pfa
 
-                    Dim PHO_Object As New LE_Calc_Pba
-                    Pba = PHO_Object.Pba
+                    Dim Pba_Object As New LE_Calc_Pba
+                    Pba = Pba_Object.Pba
 
                     ' The Base condition uses the base pressure Pba. Min, Norm and Max use the
                     ' flowing pressure Pfa.
                     If m_Condition = Condition.Base Then
-                        m_Density = (Pba * base_mgas) / (constR0 * TempR * base_z)
+                        m_Density = (Pba * base_mgas) / (constR0 * TempR * z_Input)
                         pressureType = "Pba"
                         pressureValue = Pba
                     Else
-                        m_Density = (Pfa * base_mgas) / (constR0 * TempR * base_z)
+                        m_Density = (Pfa * base_mgas) / (constR0 * TempR * z_Input)
                         pressureType = "Pfa"
                         pressureValue = Pfa
                     End If
@@ -228,7 +228,7 @@ Public Class LE_Calc_Density
                         Results.DebugListAdd("Density", "6.3.1", m_Condition, "TxR", TempR)
 
                     If DEBUGFLAG Then _
-                        Results.DebugListAdd("Density", "6.3.1", m_Condition, "Z", base_z)
+                        Results.DebugListAdd("Density", "6.3.1", m_Condition, "Z", z_Input)
 
                 Case "MW"
 
@@ -238,13 +238,13 @@ Public Class LE_Calc_Density
 
                     Select Case m_Condition
                         Case modPublic.Condition.Min
-                            base_z = FormVariables.CompressibilityMin
+                            z_Input = FormVariables.CompressibilityMin
                         Case modPublic.Condition.Norm
-                            base_z = FormVariables.CompressibilityNorm
+                            z_Input = FormVariables.CompressibilityNorm
                         Case modPublic.Condition.Max
-                            base_z = FormVariables.CompressibilityMax
+                            z_Input = FormVariables.CompressibilityMax
                         Case modPublic.Condition.Base
-                            base_z = FormVariables.CompressibilityBase
+                            z_Input = FormVariables.CompressibilityBase
 
                     End Select
 
@@ -253,15 +253,15 @@ Public Class LE_Calc_Density
                     Dim pfaObject As New LE_Calc_Pfa(m_Condition)
                     Pfa = pfaObject.Pfa
 
-                    Dim PHO_Object As New LE_Calc_Pba
-                    Pba = PHO_Object.Pba
+                    Dim Pba_Object As New LE_Calc_Pba
+                    Pba = Pba_Object.Pba
 
                     If m_Condition = Condition.Base Then
-                        m_Density = (Pba * MW) / (constR0 * TempR * base_z)
+                        m_Density = (Pba * MW) / (constR0 * TempR * z_Input)
                         pressureType = "Pba"
                         pressureValue = Pba
                     Else
-                        m_Density = (Pfa * MW) / (constR0 * TempR * base_z)
+                        m_Density = (Pfa * MW) / (constR0 * TempR * z_Input)
                         pressureType = "Pfa"
                         pressureValue = Pfa
                     End If
@@ -287,7 +287,7 @@ Public Class LE_Calc_Density
                         Results.DebugListAdd("Density", "6.3.1", m_Condition, "TxR", TempR)
 
                     If DEBUGFLAG Then _
-                        Results.DebugListAdd("Density", "6.3.1", m_Condition, "Z", base_z)
+                        Results.DebugListAdd("Density", "6.3.1", m_Condition, "Z", z_Input)
 
             End Select
 
@@ -316,8 +316,8 @@ Public Class LE_Calc_Density
             Dim pfaObject As New LE_Calc_Pfa(m_Condition)
             Pfa = pfaObject.Pfa
 
-            Dim PHO_Object As New LE_Calc_Pba
-            Pba = PHO_Object.Pba
+            Dim Pba_Object As New LE_Calc_Pba
+            Pba = Pba_Object.Pba
 
             If m_Condition = Condition.Base Then
                 m_Density = (Pba * mgas) / (constR0 * TempR * z)
@@ -420,7 +420,7 @@ Public Class LE_Calc_Density
             Dim Pr As Single = Pr_Object.Pr
 
             'Declare Local variables
-            Dim VS0, VS0Bexp, VS0Cexp, VS, VCR0, VRExp, VR0Exp, VidealGas As Single
+            Dim VS0, VS0Bexp, VS0Cexp, VS, VCR0, VRExp, VR0Exp, Vliq As Single
             Dim VS0A() As Double = {482.8542, -1154.3, 790.0973, -212.144, 93.4904}
             Dim VS0B() As Double = {0.0264, 0.427115, 0.5}
             Dim VS0C() As Double = {9.289224, 2.510397, 0.593972, 0.00109}
@@ -454,7 +454,7 @@ Public Class LE_Calc_Density
                  Results.DebugListAddSpace()
 
             ' At Tr = 1 the divisor is -0.00001 rather than zero.
-            VRExp = (VS0E(0) + VS0E(1) * Tr + VS0E(2) * Tr ^ 2 + VS0E(3) * Tr ^ 3) / (Tr - 1.00001)
+            VRExp = (VS0E(0) + VS0E(1) * Tr + VS0E(2) * Tr ^ 2 + VS0E(3) * Tr ^ 3) / (Tr - Tmax)
 
             If DEBUGFLAG Then _
                  Results.DebugListAdd("Density", "6.2.1.5", m_Condition, "VR", VRExp)
@@ -597,10 +597,10 @@ Public Class LE_Calc_Density
 
             ' Liquid molar volume, logged as Vliq. The next step divides MW by it, so it must not
             ' be 0.
-            VidealGas = VR0Exp * VS * VCR0 * (1 - m_Acentric * VRExp)
+            Vliq = VR0Exp * VS * VCR0 * (1 - m_Acentric * VRExp)
 
             If DEBUGFLAG Then _
-                 Results.DebugListAdd("Density", "6.2.1.1", m_Condition, "Vliq", VidealGas)
+                 Results.DebugListAdd("Density", "6.2.1.1", m_Condition, "Vliq", Vliq)
             If DEBUGFLAG Then _
                  Results.DebugListAdd("Density", "6.2.1.1", m_Condition, "VR0", VR0Exp)
             If DEBUGFLAG Then _
@@ -617,14 +617,14 @@ Public Class LE_Calc_Density
 
             ' The result is in the unit implied by constR0 and the table's Tc and Pc. Conversion
             ' to selected units comes only afterwards.
-            m_Density = m_LiquidMW / VidealGas
+            m_Density = m_LiquidMW / Vliq
 
             If DEBUGFLAG Then _
                 Results.DebugListAdd("Density", "6.2.1", m_Condition, "Liquid Density (Standard Input)", m_Density)
             If DEBUGFLAG Then _
                 Results.DebugListAdd("Density", "6.2.1", m_Condition, "Density", m_LiquidMW)
             If DEBUGFLAG Then _
-                Results.DebugListAdd("Density", "6.2.1", m_Condition, "Density", VidealGas)
+                Results.DebugListAdd("Density", "6.2.1", m_Condition, "Density", Vliq)
 
             m_Density = ConvertDensityToSelectedUnits(m_Density)
 
@@ -773,11 +773,11 @@ Public Class LE_Calc_Density
     End Sub
 
     Private Function CalcGasPv() As Single
-        Dim TfExp, TfF, PvExp, PvExp_A, PvExp_B, PvExp_C, PvExp_D, PvExp_E As Single
+        Dim TfExp, TfK, PvExp, PvExp_A, PvExp_B, PvExp_C, PvExp_D, PvExp_E As Single
 
         TfExp = T()
         ' Rankine to kelvin, e.g. 518.67 / 1.8 = 288.15.
-        TfF = TfExp / 1.8
+        TfK = TfExp / 1.8
 
         ' With no table the vapour pressure is 0 and nothing is logged.
         If DB.GasProperties Is Nothing Then
@@ -807,8 +807,8 @@ Public Class LE_Calc_Density
         Next
 
         ' If no row matches, all coefficients stay 0 and the result is 10^0 × 0.019336777871 =
-        ' 0.019336777871 rather than 0. TfF must be positive for Log10 and the B term.
-        PvExp = 10 ^ (PvExp_A + PvExp_B / TfF + PvExp_C * Math.Log10(TfF) + PvExp_D * TfF + PvExp_E * TfF ^ 2) * 0.019336777871
+        ' 0.019336777871 rather than 0. TfK must be positive for Log10 and the B term.
+        PvExp = 10 ^ (PvExp_A + PvExp_B / TfK + PvExp_C * Math.Log10(TfK) + PvExp_D * TfK + PvExp_E * TfK ^ 2) * 0.019336777871
 
 
         If DEBUGFLAG Then _
@@ -830,7 +830,7 @@ Public Class LE_Calc_Density
               Results.DebugListAdd("Density", "6.2.1.6", m_Condition, "Pv-Gas E", PvExp_E)
 
         If DEBUGFLAG Then _
-              Results.DebugListAdd("Density", "6.2.1.6", m_Condition, "Pv-Gas Tf", TfF)
+              Results.DebugListAdd("Density", "6.2.1.6", m_Condition, "Pv-Gas Tf", TfK)
 
         If DEBUGFLAG Then _
         Results.DebugListAddSpace()

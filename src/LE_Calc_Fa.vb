@@ -10,7 +10,7 @@ Public Class LE_Calc_Fa
     Dim m_FaD_Pipe As Single
     Dim m_Fad_Primary As Single
     Dim m_Fa_Avg As Single
-    Dim m_AlphaAvg As Single 'old alpha_avg var
+    Dim m_AlphaAvg As Single
 
     Dim m_Condition As Condition 'Variable that gets assigned to the flowing condition for this object
 
@@ -68,9 +68,9 @@ Public Class LE_Calc_Fa
     Private Sub Calculate_Fa()
         ' The alpha object is built before the zero-flow test, so it still runs and uses up calls
         ' when the result is zero.
-        Dim FaObj As New LE_Calc_Alpha(m_Condition)
-        Dim AlphaPipe As Single = FaObj.AlphaPipe
-        Dim AlphaPrimary As Single = FaObj.AlphaPrimary
+        Dim AlphaObj As New LE_Calc_Alpha(m_Condition)
+        Dim AlphaPipe As Single = AlphaObj.AlphaPipe
+        Dim AlphaPrimary As Single = AlphaObj.AlphaPrimary
 
 
         'Tests to see if the flow input is zero 
@@ -133,7 +133,7 @@ Public Class LE_Calc_Fa
         '8.1.2
         '8.2.1
         '8.2.2
-        m_AlphaAvg = CSng((AlphaPrimary + AlphaPipe) / 2) 'page 18, consistent w/ the calculations of spreadsheet
+        m_AlphaAvg = (AlphaPrimary + AlphaPipe) / 2 'page 18, consistent w/ the calculations of spreadsheet
         If DEBUGFLAG Then Results.DebugListAdd("Fa", "8.1.2", m_Condition, "AlphaAvg", m_AlphaAvg)
         If DEBUGFLAG Then Results.DebugListAdd("Fa", "8.1.2", m_Condition, "AlphaPrimary", AlphaPrimary)
         If DEBUGFLAG Then Results.DebugListAdd("Fa", "8.1.2", m_Condition, "AlphaPipe", AlphaPipe)
