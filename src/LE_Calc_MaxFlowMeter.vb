@@ -78,11 +78,8 @@ Public Class LE_Calc_MaxFlowMeter
         ' adds to CallTotal.
         Dim tempVsonic As Single = (New LE_Calc_Vsonic(m_Condition)).Vsonic
 
-        Dim Equation_ID As Integer
-        Equation_ID = FindEquation()
-
         'Determine equation based on Condition
-        Select Case Equation_ID
+        Select Case FindEquation()
             Case 1, 4, 9, 11, 13
                 'MaxFlowMeter = Vsonic * Am * Density * C1 * C2 * C4
                 Dim tempDensity As Single = (New LE_Calc_Density(m_Condition)).Density

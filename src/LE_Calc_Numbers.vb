@@ -21,7 +21,6 @@ Public Class LE_Calc_N
     ''' </summary>
     Private ReadOnly m_Nbase As Single = Math.Sqrt(64.3481) * Math.PI / 4 * (1 / 144) * Math.Sqrt(1 / 12) * 60
     Private m_Pb, m_TbR As Single
-    Private Const m_Mair As Single = 28.962479
     Private m_C1 As Single
     Private m_C2 As Single
     Private m_C3 As Single
@@ -207,8 +206,8 @@ Public Class LE_Calc_N
     Private Sub EquationF()
         m_Equation = "2.1.6"
         ' This is the same as EquationG except for the extra division by the square root of
-        ' m_Mair. m_Pb and m_TbR must already hold the values converted in Calculate_N.
-        m_N = m_Nbase * Math.Sqrt(m_pwb) * (Math.Sqrt(StringConst.constR0 * m_TbR) / (m_Pb * Math.Sqrt(m_Mair))) * m_C1 * m_C2 * m_C6 ^ 2 * Math.Sqrt(m_C3 * m_C5)
+        ' constMair. m_Pb and m_TbR must already hold the values converted in Calculate_N.
+        m_N = m_Nbase * Math.Sqrt(m_pwb) * (Math.Sqrt(StringConst.constR0 * m_TbR) / (m_Pb * Math.Sqrt(StringConst.constMair))) * m_C1 * m_C2 * m_C6 ^ 2 * Math.Sqrt(m_C3 * m_C5)
         AddDebugValuesCommonToAllEquations()
         If DEBUGFLAG Then Results.DebugListAdd("N", m_Equation, m_Condition, "C5", CStr(m_C5))
         If DEBUGFLAG Then Results.DebugListAdd("N", m_Equation, m_Condition, "C6", CStr(m_C6))
@@ -280,7 +279,6 @@ Public Class LE_Calc_Nr
     ''' </summary>
     Private m_NrBase As Single = 378.95782F
 
-    Private Const m_Mair As Single = 28.962479
     Private m_C1 As Single
     Private m_C2 As Single
     Private m_C3 As Single
@@ -421,14 +419,14 @@ Public Class LE_Calc_Nr
     End Sub
 
     Private Sub EquationD()
-        m_Nr = m_NrBase / (m_C1 * m_C2 * m_C6 * m_C7) * (m_Mair / StringConst.constR0)
+        m_Nr = m_NrBase / (m_C1 * m_C2 * m_C6 * m_C7) * (StringConst.constMair / StringConst.constR0)
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "Nr", CStr(m_Nr))
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "Nr", CStr(m_NrBase))
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "C1", CStr(m_C1))
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "C2", CStr(m_C2))
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "C6", CStr(m_C6))
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "C7", CStr(m_C7))
-        If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "Mair", CStr(m_Mair))
+        If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "Mair", CStr(StringConst.constMair))
         If DEBUGFLAG Then Results.DebugListAdd("Nr", "5.2.4", m_Condition, "R0", CStr(StringConst.constR0))
         If DEBUGFLAG Then Results.DebugListAddSpace()
     End Sub

@@ -148,12 +148,12 @@ Public Class LE_Calc_RD
         Dim mySGb As Single = myBaseSG.SG
         ' Standard volume is turned into actual volume by SGb/SGf, then multiplied by SGf again,
         ' so SGf cancels: Flow = 100, SGb = 1.0, SGf = 0.8 gives 125, then 125 * 0.8 = 100.
-        Dim myFlowStd As Single = m_Flow * (mySGb / mySGf)
-        m_RD = m_Nr * (myFlowStd * mySGf / (m_u * m_Df))
+        Dim myFlowActual As Single = m_Flow * (mySGb / mySGf)
+        m_RD = m_Nr * (myFlowActual * mySGf / (m_u * m_Df))
         If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "RD - Vol,Standard, SG", m_RD)
         If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "Nr", m_Nr)
         ' The value logged as "Flow - Actual" is the converted flow, not m_Flow.
-        If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "Flow - Actual", myFlowStd)
+        If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "Flow - Actual", myFlowActual)
         If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "SGf", mySGf)
         If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "u", m_u)
         If DEBUGFLAG Then Results.DebugListAdd("RD", "5.1.2 std", m_Condition, "Df", m_Df)

@@ -107,7 +107,7 @@ Public Class LE_Calc_Resonance
         Dim Pba1 As Single
         Dim Zb1 As Single
 
-        Dim Vapor As Single
+        Dim Densityf As Single
         Dim Am As Single
 
 
@@ -231,7 +231,7 @@ Public Class LE_Calc_Resonance
         If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAddSpace()
 
         Dim DensityCalc As New LE_Calc_Density(m_Condition)
-        Vapor = DensityCalc.Density
+        Densityf = DensityCalc.Density
         Dim AmCalc As New LE_Calc_Am(m_Condition)
         Am = AmCalc.Am
 
@@ -243,15 +243,15 @@ Public Class LE_Calc_Resonance
             ' which is stored but not treated as cached.
             Case 1, 4, 9, 11, 13
 
-                m_Vres_low = 60 * Vapor * Vres1 * Am * C1 * C2 * C4
-                m_Vres_high = 60 * Vapor * Vres2 * Am * C1 * C2 * C4
+                m_Vres_low = 60 * Densityf * Vres1 * Am * C1 * C2 * C4
+                m_Vres_high = 60 * Densityf * Vres2 * Am * C1 * C2 * C4
 
 
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "Vres low", m_Vres_low)
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "Vres high", m_Vres_high)
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "V low", Vres1)
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "V high", Vres2)
-                If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "Densityf", Vapor)
+                If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "Densityf", Densityf)
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "Am", Am)
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "C1", C1)
                 If modPublic.DEBUGFLAG = True Then modPublic.Results.DebugListAdd("Resonance", "10.1.7", m_Condition, "C2", C2)
@@ -352,21 +352,14 @@ Public Class LE_Calc_Resonance
 
         Dim Type As String = ""
         Dim Size As String = ""
-        Dim pfsDiameter As Single
-        Dim TempPfs As Single
-        Dim pfsPlate As New LE_Calc_D
-        Dim D As Single = pfsPlate.D
+        Dim AyrSizeLimit As Single
+        Dim PipeDCalc As New LE_Calc_D
+        Dim D As Single = PipeDCalc.D
 
 
         'Only certain size available with the round, ellipse and annular. In the database, you only see the different sizes. 
         ' changes <1/2, 1/2, 3/4,1 1/4,2 1/4in to s1/2, s3/4,s1 1/4, s 2 1/4 in database
 
-
-        If FormVariables.PipeUnits = "mm" Then
-            pfsDiameter = D / 25.4
-        Else
-            pfsDiameter = D
-        End If
 
         Select Case modPublic.FormVariables.MeterSeries
 
@@ -398,15 +391,15 @@ Public Class LE_Calc_Resonance
                 If modPublic.FormVariables.MeterSeries = "AYR / ARYSS" Then
                     Select Case modPublic.FormVariables.PipeUnits
                         Case "in"
-                            TempPfs = 10
+                            AyrSizeLimit = 10
                         Case "mm"
-                            TempPfs = 250
+                            AyrSizeLimit = 250
                     End Select
 
                     Size = "AYR1"
 
                     If IsNumeric(modPublic.FormVariables.PipeNominalSize) = True Then
-                        If modPublic.FormVariables.PipeNominalSize >= TempPfs Then
+                        If modPublic.FormVariables.PipeNominalSize >= AyrSizeLimit Then
                             Size = "AYR2"
                         Else
                             Size = "AYR1"

@@ -76,8 +76,8 @@ Public Class LE_Calc_SG
         If (Not (FormVariables.CustomFluidProperties)) Or (FormVariables.CustomFluidDataInputType = "MW") Then
 
             ' Mgas = Sum of Molecular weight * Ki
-            Dim Gas = New LE_Calc_Mgas
-            Mgas = Gas.Mgas
+            Dim MgasCalc = New LE_Calc_Mgas
+            Mgas = MgasCalc.Mgas
 
             ' Eq. (6.3.10)
             m_SG = Mgas / constMair
@@ -89,10 +89,10 @@ Public Class LE_Calc_SG
         ElseIf FormVariables.CustomFluidDataInputType = "DENSITY" Then
 
             ' Mgas = Sum of Molecular weight * Ki
-            Dim Gas = New LE_Calc_Mgas
+            Dim MgasCalc = New LE_Calc_Mgas
             ' Density input still takes SG from molecular weight; the entered density is not used
             ' here.
-            Mgas = Gas.Mgas
+            Mgas = MgasCalc.Mgas
 
             ' Eq. (6.3.10)
             m_SG = Mgas / constMair

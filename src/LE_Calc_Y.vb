@@ -153,7 +153,6 @@ Public Class LE_Calc_Y
     End Sub
 
     Private Sub Calc_r()
-        Dim flow As Condition = m_Condition 'hwset=(Point1.hw)
         Dim DPmeasured As Single
         ' For exact sizing at the Norm condition, the differential comes from DPnorm on the
         ' form instead of the value passed in.
@@ -178,12 +177,6 @@ Public Class LE_Calc_Y
     Private Sub FindABC_NonPitotTable()
         Dim Y_Meter As String = ""
         Dim D As Single = (New LE_Calc_D).D
-        Dim d2 As Single
-        If FormVariables.PipeUnits = "mm" Then
-            d2 = D / 25.4
-        Else
-            d2 = D
-        End If
         Select Case FormVariables.MeterSeries()
             Case "Low Loss (V/LPL)"
                 Y_Meter = "LPL"
@@ -222,12 +215,6 @@ Public Class LE_Calc_Y
         Dim Y_Type As String = ""
         Dim Y_Size As String = ""
         Dim D As Single = (New LE_Calc_D).D
-        Dim d2 As Single
-        If FormVariables.PipeUnits = "mm" Then
-            d2 = D / 25.4
-        Else
-            d2 = D
-        End If
         Select Case FormVariables.MeterSeries()
             Case "Ellipse"
                 Y_Type = "ELLIPSE"

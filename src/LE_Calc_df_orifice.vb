@@ -73,14 +73,6 @@ Public Class LE_Calc_df_orifice
                 Dim Actual As New LE_Calc_D() 'Result In = PipeUnits
                 Dim D_Single As Single = Actual.D
 
-                Dim PipeInDiameter As Single
-
-                If FormVariables.PipeUnits = "mm" Then
-                    PipeInDiameter = D_Single / 25.4
-                Else
-                    PipeInDiameter = D_Single
-                End If
-
                 '*********************************
                 Dim MeterSensorSeries As String = ""
                 Dim MeterSensorSize As String = ""
@@ -185,8 +177,8 @@ Public Class LE_Calc_df_orifice
                 Dim FaD As New LE_Calc_Fa(Me.m_Condition)
                 Dim fad_single As Single = FaD.Fad_Primary 'Result DimLess
 
-                Dim units As New LE_Calc_diameter(m_Condition)
-                Dim dActual As Single = units.d
+                Dim diameterCalc As New LE_Calc_diameter(m_Condition)
+                Dim dActual As Single = diameterCalc.d
 
                 Me.m_df = dActual * fad_single 'Result In = PipeUnits
 
@@ -216,8 +208,8 @@ Public Class LE_Calc_df_orifice
                 Dim FaD As New LE_Calc_Fa(Me.m_Condition)
                 Dim fad_single As Single = FaD.Fad_Primary 'Result DimLess
 
-                Dim units As New LE_Calc_diameter(m_Condition)
-                Dim dActual As Single = units.d
+                Dim diameterCalc As New LE_Calc_diameter(m_Condition)
+                Dim dActual As Single = diameterCalc.d
 
                 Me.m_df = dActual * fad_single 'Result In = PipeUnits
 

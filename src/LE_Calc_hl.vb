@@ -104,8 +104,6 @@ Public Class LE_Calc_hl
 
         'Get Pipe Size
         Dim D = (New LE_Calc_D()).D
-        Dim p As Single
-        If FormVariables.PipeUnits = "mm" Then p = D / 25.4
 
         'Find pitot type
         Select Case FormVariables.MeterSeries
@@ -127,15 +125,15 @@ Public Class LE_Calc_hl
                 If FormVariables.MeterSeries <> "AYR / ARYSS" Then
                     PitotSize = "s1 1/4"
                 Else 'ARYSS
-                    Dim T As Single
+                    Dim AyrSizeLimit As Single
                     Select Case FormVariables.PipeUnits
-                        Case "in" : T = 10
-                        Case "mm" : T = 250
+                        Case "in" : AyrSizeLimit = 10
+                        Case "mm" : AyrSizeLimit = 250
                     End Select
                     PitotSize = "AYR1"
                     'NOTE: If Pipe is not numeric, then choose "AYR1" size
                     If IsNumeric(FormVariables.PipeNominalSize) Then
-                        If CDbl(FormVariables.PipeNominalSize) < T Then PitotSize = "AYR1" Else PitotSize = "AYR2"
+                        If CDbl(FormVariables.PipeNominalSize) < AyrSizeLimit Then PitotSize = "AYR1" Else PitotSize = "AYR2"
                     End If
                 End If
                 'AMAX diameter ratio is 2-1/4
@@ -176,8 +174,6 @@ Public Class LE_Calc_hl
 
         'Get Pipe Size
         Dim D = (New LE_Calc_D()).D
-        Dim p As Single
-        If FormVariables.PipeUnits = "mm" Then p = D / 25.4
 
         'Find Non-pitot type
         Select Case FormVariables.MeterSeries

@@ -85,7 +85,7 @@ Public Class LE_Calc_hw
         Dim CalcType As String
         Dim _hwMax As Single
         Dim _C As Single = New LE_Calc_C(m_Condition).C
-        Dim _tempMax As Single
+        Dim _MaxFlow As Single
         Dim Fs As Single
 
         ' Zero flow input gives hw = 0 and skips the sonic and maximum checks.
@@ -156,13 +156,13 @@ Public Class LE_Calc_hw
                 Dim _Fs = New LE_Calc_FS(m_Condition).FS
                 ' Maximum flow is C * sqrt(hwMax), with Fs included for the standard-volume
                 ' equations 3, 6, 8, 10 and 15, as in hw below. Example: C = 50, hwMax = 100 gives 500.
-                _tempMax = _C * _Fs * Sqrt(_hwMax)
+                _MaxFlow = _C * _Fs * Sqrt(_hwMax)
             Case Else
-                _tempMax = _C * Sqrt(_hwMax)
+                _MaxFlow = _C * Sqrt(_hwMax)
         End Select
 
         'Compare our input flow to the Actual MaxFlow (only liquids have a max DP; gas and steam are checked above for sonic flow)
-        If FormVariables.FluidMedium = "Liquid" AndAlso Flow > _tempMax Then
+        If FormVariables.FluidMedium = "Liquid" AndAlso Flow > _MaxFlow Then
 
             'Set the Error Flags on a case by case basis with FLOW
 
@@ -178,9 +178,9 @@ Public Class LE_Calc_hw
                 m_hw = _hwMax
             End If
 
-            Results(m_Condition).FlowRate = _tempMax
+            Results(m_Condition).FlowRate = _MaxFlow
             If DEBUGFLAG Then Results.DebugListAdd("hw", "error 2", m_Condition, "hw is now SET TO HwMax", m_hw)
-            If DEBUGFLAG Then Results.DebugListAdd("hw", "error 2", m_Condition, "FlowRate is now SET to MaxFlow", _tempMax)
+            If DEBUGFLAG Then Results.DebugListAdd("hw", "error 2", m_Condition, "FlowRate is now SET to MaxFlow", _MaxFlow)
             'Exit the function, now that we are finished
             Exit Sub
 
@@ -287,12 +287,12 @@ Public Class LE_Calc_hw
 
     Private Sub IterateHw()
         ' This bounds the first pass: a change of 10,000,000 percent or more counts as divergence.
-        Dim MaxHwTester As Single = 10000000
+        Dim PrevDeltaPercent As Single = 10000000
         Dim _DeltaPercent As Single
         Dim HwTester As Single
         Dim CalcC As New LE_Calc_C(m_Condition)
         Dim _C As Single = CalcC.C
-        Dim _tempMax As Single
+        Dim _MaxFlow As Single
 
 
         '------------------------------------------------------------------------------------------------
@@ -305,7 +305,6 @@ Public Class LE_Calc_hw
             Dim DensityFactor As Single
             Dim Betaf As Single
             Dim k As Single
-            Dim pwa As Single
             Dim Pfa As Single
             Dim _DPmax As Single
             Dim Eq As Integer
@@ -328,7 +327,6 @@ Public Class LE_Calc_hw
 
             Betaf = New LE_Calc_Betaf(m_Condition).Betaf
             k = New LE_Calc_k_IsentropicExp(m_Condition).k
-            pwa = ConvertDPToPSI(m_hw)
             Pfa = New LE_Calc_Pfa(m_Condition).Pfa
 
             _DPmax = 561.6F * Pfa * k / ((0.649 + 0.696 * (Betaf ^ 4)) * g_pwb() * C3())
@@ -347,26 +345,26 @@ Public Class LE_Calc_hw
             Select Case Eq
                 Case 1, 4, 9, 11, 13
                     '1.2.1
-                    _tempMax = Y * Math.Sqrt(_DPmax)
-                    If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "Max Flow Rate - Mass", _tempMax)
+                    _MaxFlow = Y * Math.Sqrt(_DPmax)
+                    If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "Max Flow Rate - Mass", _MaxFlow)
 
                 Case 2, 5, 7, 12, 14
                     '1.2.2
-                    _tempMax = Y * Math.Sqrt(_DPmax)
-                    If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "Max Flow Rate - Volume", _tempMax)
+                    _MaxFlow = Y * Math.Sqrt(_DPmax)
+                    If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "Max Flow Rate - Volume", _MaxFlow)
                 Case 3, 6, 8, 10, 15
                     '1.2.3
                     Fs = New LE_Calc_FS(Condition.Norm).FS
-                    _tempMax = Y * Fs * Math.Sqrt(_DPmax)
-                    If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "Max Flow Rate - Volume Standard", _tempMax)
+                    _MaxFlow = Y * Fs * Math.Sqrt(_DPmax)
+                    If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "Max Flow Rate - Volume Standard", _MaxFlow)
                     If DEBUGFLAG Then Results.DebugListAdd("Flow Rate", "10.2.6.2", m_Condition, "FS", Fs)
 
             End Select
 
-            If HwTester > _tempMax Then
+            If HwTester > _MaxFlow Then
                 Results(m_Condition).Y = 0.675F
                 Results(m_Condition).hw = _DPmax
-                Results(m_Condition).Err55MaxFlow = _tempMax
+                Results(m_Condition).Err55MaxFlow = _MaxFlow
                 Results(m_Condition).Error55 = True
                 Exit Sub
             Else
@@ -416,7 +414,7 @@ Public Class LE_Calc_hw
             ' ********************************************************************************
             'Exit loop if there is no convergence.
             ' ********************************************************************************
-            If _DeltaPercent >= MaxHwTester _
+            If _DeltaPercent >= PrevDeltaPercent _
             Or Not IsValidNumber(_DeltaPercent) Then
 
                 If DEBUGFLAG Then Results.DebugListAdd("Hw", "", m_Condition, "Hw, C iteration FAIL", 0)
@@ -428,7 +426,7 @@ Public Class LE_Calc_hw
 
             ' Each pass must change hw by less than the one before. An equal or larger change is
             ' treated as divergence on the next pass.
-            MaxHwTester = _DeltaPercent
+            PrevDeltaPercent = _DeltaPercent
 
         Next
     End Sub

@@ -73,29 +73,29 @@ Public Class LE_Calc_k_IsentropicExp
 
         Dim Cp As Single  'Specific Heat Gas
         Dim Cv As Single  'Specific Heat Gas
-        Dim TR As Single 'Reduced temp
+        Dim TfR As Single 'Flowing temp (R)
 
         Select Case m_Condition
             Case Condition.Min
                 ' Cp_A to Cp_E are applied to this ConvertToR value, so the coefficients must be
                 ' in the same temperature scale.
-                TR = ConvertToR(FormVariables.TemperatureMin)
+                TfR = ConvertToR(FormVariables.TemperatureMin)
             Case Condition.Norm
-                TR = ConvertToR(FormVariables.TemperatureNorm)
+                TfR = ConvertToR(FormVariables.TemperatureNorm)
             Case Condition.Max
-                TR = ConvertToR(FormVariables.TemperatureMax)
+                TfR = ConvertToR(FormVariables.TemperatureMax)
         End Select
 
-        Dim fluidTypeInsideK As String
+        Dim fluidMediumForK As String
         ' Water vapour takes the steam route whatever FluidMedium says. A medium that is neither
         ' Gas nor Steam matches no case and leaves k at 0.
         If IsWaterVapor() = True Then
-            fluidTypeInsideK = "Steam"
+            fluidMediumForK = "Steam"
         Else
-            fluidTypeInsideK = FormVariables.FluidMedium
+            fluidMediumForK = FormVariables.FluidMedium
         End If
 
-        Select Case fluidTypeInsideK
+        Select Case fluidMediumForK
 
             Case "Gas"
 
@@ -124,14 +124,14 @@ Public Class LE_Calc_k_IsentropicExp
                     Next
                 End If
 
-                Cp = A + (B * TR) + (C * TR ^ 2) + (D * TR ^ 3) + (E * TR ^ 4)
+                Cp = A + (B * TfR) + (C * TfR ^ 2) + (D * TfR ^ 3) + (E * TfR ^ 4)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "Cp Gas", Cp)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "A", A)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "B", B)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "C", C)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "D", D)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "E", E)
-                If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "TR", TR)
+                If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.2", m_Condition, "TR", TfR)
                 If DEBUGFLAG Then Results.DebugListAddSpace()
                 ' Example: with Cp = 3.5 times R0, k = 3.5 / 2.5 = 1.4. If Cp equals R0, this
                 ' divides by zero.
@@ -141,7 +141,7 @@ Public Class LE_Calc_k_IsentropicExp
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.1", m_Condition, "R0", StringConst.constR0)
 
             Case "Steam"
-                Dim clsSteam As New clsSteam
+                Dim SteamPackage As New clsSteam
                 Dim TemperatureK As Single 'Temperature of flow (in Kelvin)
                 Dim PressureMPa As Single 'Pressure of flow (in MPa)
                 Select Case m_Condition
@@ -160,22 +160,22 @@ Public Class LE_Calc_k_IsentropicExp
                 ' A saturated state is fixed by one variable, so only the one named by FluidName
                 ' is set. If FluidName is neither, neither is set.
                 If FormVariables.FluidType = "Saturated Steam" Then
-                    clsSteam.Saturated = True
+                    SteamPackage.Saturated = True
                     'Calc and set Property based on condition. It is a 2-input param equation
                     If FormVariables.FluidName = "Temperature" Then '                                        2 Phase
-                        clsSteam.TemperatureK = TemperatureK
+                        SteamPackage.TemperatureK = TemperatureK
                     End If
                     If FormVariables.FluidName = "Pressure" Then '                                              2 Phase
-                        clsSteam.PressureMPa = PressureMPa
+                        SteamPackage.PressureMPa = PressureMPa
                     End If
                 Else
                     ' Superheated steam needs both pressure and temperature.
-                    clsSteam.Saturated = False
-                    clsSteam.PressureMPa = PressureMPa
-                    clsSteam.TemperatureK = TemperatureK
+                    SteamPackage.Saturated = False
+                    SteamPackage.PressureMPa = PressureMPa
+                    SteamPackage.TemperatureK = TemperatureK
                 End If
-                Cp = clsSteam.Cp
-                Cv = clsSteam.Cv
+                Cp = SteamPackage.Cp
+                Cv = SteamPackage.Cv
                 m_k = Cp / Cv
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.1.1", m_Condition, "k, kappa - Steam", m_k)
                 If DEBUGFLAG Then Results.DebugListAdd("IsentropicExp", "9.1.1.1", m_Condition, "Cp - Steam", Cp)

@@ -36,10 +36,10 @@ Public Class LE_Calc_u
     End Property
 
     ''' <summary>
-    ''' TR is the converted temperature set by FindTR, not the reduced temperature from LE_Calc_Tr.
+    ''' TfR is the flowing temperature in Rankine, set by FindTfR.
     ''' A to D keep their last values when no list entry matches, which is 0 on a new instance.
     ''' </summary>
-    Private TR, A, B, C, D As Single
+    Private TfR, A, B, C, D As Single
 
     Private Sub Calculate_u()
 
@@ -97,7 +97,7 @@ Public Class LE_Calc_u
 
     Private Sub GasViscosity()
 
-        FindTR()
+        FindTfR()
 
         If Not (GasProperties Is Nothing) Then
 
@@ -114,12 +114,12 @@ Public Class LE_Calc_u
         End If
 
         ' CEA. (7.1.2)
-        m_u = A + (B * TR) + (C * (TR ^ 2))
+        m_u = A + (B * TfR) + (C * (TfR ^ 2))
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.2", m_Condition, "Gas Viscosity", m_u)
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.2", m_Condition, "A", A)
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.2", m_Condition, "B", B)
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.2", m_Condition, "C", C)
-        If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.2", m_Condition, "TR", TR)
+        If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.2", m_Condition, "TR", TfR)
         If DEBUGFLAG Then Results.DebugListAddSpace()
 
     End Sub
@@ -133,7 +133,7 @@ Public Class LE_Calc_u
         ' Error Checks from LE_Calc_Pv 
         If CheckForError50_51_54(m_Condition, Pv) Then m_u = 0 : Exit Sub
 
-        FindTR()
+        FindTfR()
 
         If Not (LiquidProperties Is Nothing) Then
 
@@ -151,7 +151,7 @@ Public Class LE_Calc_u
         End If
 
         ' CEA. (7.1.1)
-        m_u = A + (B / TR) + (C * TR) + (D * (TR ^ 2))
+        m_u = A + (B / TfR) + (C * TfR) + (D * (TfR ^ 2))
 
         ' The coefficient equation gives log10 of the viscosity, so an exponent of 0.3 becomes
         ' about 2.0.
@@ -161,7 +161,7 @@ Public Class LE_Calc_u
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.1", m_Condition, "B", B)
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.1", m_Condition, "C", C)
         If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.1", m_Condition, "D", D)
-        If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.1", m_Condition, "TR", TR)
+        If DEBUGFLAG Then Results.DebugListAdd("u", "7.1.1", m_Condition, "TR", TfR)
         If DEBUGFLAG Then Results.DebugListAddSpace()
 
     End Sub
@@ -219,12 +219,12 @@ Public Class LE_Calc_u
 
     End Sub
 
-    Private Sub FindTR()
+    Private Sub FindTfR()
 
         Select Case m_Condition
-            Case Condition.Min : TR = ConvertToR(FormVariables.TemperatureMin)
-            Case Condition.Norm : TR = ConvertToR(FormVariables.TemperatureNorm)
-            Case Condition.Max : TR = ConvertToR(FormVariables.TemperatureMax)
+            Case Condition.Min : TfR = ConvertToR(FormVariables.TemperatureMin)
+            Case Condition.Norm : TfR = ConvertToR(FormVariables.TemperatureNorm)
+            Case Condition.Max : TfR = ConvertToR(FormVariables.TemperatureMax)
         End Select
 
     End Sub
