@@ -51,7 +51,7 @@ Public Class clsPipeTable
     ''' </summary>
     Private m_Nominal As String
 
-    Private m_PipeMaterials2() As clsPipeMaterial             'Optional Pipe Material List (Name and ID code)
+    Private m_PipeMaterials() As clsPipeMaterial             'Optional Pipe Material List (Name and ID code)
     Private m_ScheduleLists() As clsScheduleList             'Optional Schedule List (Name and ID code)
 
 #End Region
@@ -63,18 +63,17 @@ Public Class clsPipeTable
         Set(ByVal value As clsPipeMaterial)
             Dim ArrayIndex As Integer
 
-            If m_PipeMaterials2 Is Nothing Then
+            If m_PipeMaterials Is Nothing Then
                 ArrayIndex = 0
             Else
-                ArrayIndex = m_PipeMaterials2.GetUpperBound(0) + 1
+                ArrayIndex = m_PipeMaterials.GetUpperBound(0) + 1
             End If
 
             ' Appends one slot per call. The order of adding sets list order, and duplicate names
             ' resolve to the first one added wherever a lookup exits on its first match.
-            ReDim Preserve m_PipeMaterials2(ArrayIndex)
+            ReDim Preserve m_PipeMaterials(ArrayIndex)
 
-            m_PipeMaterials2(ArrayIndex) = New clsPipeMaterial
-            m_PipeMaterials2(ArrayIndex) = value
+            m_PipeMaterials(ArrayIndex) = value
 
         End Set
     End Property
@@ -91,7 +90,6 @@ Public Class clsPipeTable
 
             ReDim Preserve m_ScheduleLists(ArrayIndex)
 
-            m_ScheduleLists(ArrayIndex) = New clsScheduleList
             m_ScheduleLists(ArrayIndex) = value
 
         End Set
@@ -101,9 +99,9 @@ Public Class clsPipeTable
         Get
             Dim MaterialList(0) As String
 
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
                 ReDim Preserve MaterialList(i)
-                MaterialList(i) = m_PipeMaterials2(i).Name
+                MaterialList(i) = m_PipeMaterials(i).Name
             Next
 
             Return MaterialList
@@ -117,27 +115,27 @@ Public Class clsPipeTable
     Default Public ReadOnly Property GetPipeMaterialList(ByVal MeterShape As String) As String()
         Get
             Dim Material(0) As String
-            Dim CtrForState As Integer = 0
+            Dim ItemCount As Integer = 0
 
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
                 Select Case MeterShape
                     Case Is = "Low Loss (V/LPL)", "Classical (SSL)", "Nozzle (SSM)", "Standard", "Remote Seals", "Ellipse", "Round", "AYR / ARYSS", "Gemini"
-                        If m_PipeMaterials2(i).UseCode = "A" Or m_PipeMaterials2(i).UseCode = "B" Or m_PipeMaterials2(i).UseCode = "C" Or m_PipeMaterials2(i).UseCode = "D" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "A" Or m_PipeMaterials(i).UseCode = "B" Or m_PipeMaterials(i).UseCode = "C" Or m_PipeMaterials(i).UseCode = "D" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                     Case Is = "CV"
-                        If m_PipeMaterials2(i).UseCode = "F" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "F" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                     Case Is = "V-Brass"
-                        If m_PipeMaterials2(i).UseCode = "G" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "G" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                 End Select
             Next
@@ -153,33 +151,33 @@ Public Class clsPipeTable
     Public ReadOnly Property GetPrimaryMaterialList(ByVal MeterShape As String) As String()
         Get
             Dim Material(0) As String
-            Dim CtrForState As Integer = 0
+            Dim ItemCount As Integer = 0
 
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
                 Select Case MeterShape
                     Case Is = "Low Loss (V/LPL)", "Classical (SSL)", "Nozzle (SSM)", "Standard", "Remote Seals", "Gemini"
-                        If m_PipeMaterials2(i).UseCode = "A" Or m_PipeMaterials2(i).UseCode = "B" Or m_PipeMaterials2(i).UseCode = "C" Or m_PipeMaterials2(i).UseCode = "D" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "A" Or m_PipeMaterials(i).UseCode = "B" Or m_PipeMaterials(i).UseCode = "C" Or m_PipeMaterials(i).UseCode = "D" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                     Case Is = "CV"
-                        If m_PipeMaterials2(i).UseCode = "F" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "F" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                     Case Is = "V-Brass"
-                        If m_PipeMaterials2(i).UseCode = "G" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "G" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                     Case Is = "Ellipse", "Round", "AYR / ARYSS"
-                        If m_PipeMaterials2(i).UseCode = "C" Or m_PipeMaterials2(i).UseCode = "D" Then
-                            ReDim Preserve Material(CtrForState)
-                            Material(CtrForState) = m_PipeMaterials2(i).Name
-                            CtrForState = CtrForState + 1
+                        If m_PipeMaterials(i).UseCode = "C" Or m_PipeMaterials(i).UseCode = "D" Then
+                            ReDim Preserve Material(ItemCount)
+                            Material(ItemCount) = m_PipeMaterials(i).Name
+                            ItemCount = ItemCount + 1
                         End If
                 End Select
             Next
@@ -190,9 +188,9 @@ Public Class clsPipeTable
 
     Public ReadOnly Property GetHoverText(ByVal SelectedText As String) As String
         Get
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-                If SelectedText = m_PipeMaterials2(i).Name Then
-                    Return m_PipeMaterials2(i).HoverText
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
+                If SelectedText = m_PipeMaterials(i).Name Then
+                    Return m_PipeMaterials(i).HoverText
                 End If
             Next
             Return ""
@@ -316,9 +314,9 @@ Public Class clsPipeTable
                 Exit Property
             End If
 
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-                If FileID = m_PipeMaterials2(i).FileID Then
-                    GetMaterialFromFileID = m_PipeMaterials2(i).Name
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
+                If FileID = m_PipeMaterials(i).FileID Then
+                    GetMaterialFromFileID = m_PipeMaterials(i).Name
                     Exit For
                 End If
             Next
@@ -344,9 +342,9 @@ Public Class clsPipeTable
     Public ReadOnly Property GetShortMaterialName() As String
         Get
             GetShortMaterialName = ""
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-                If m_Material = m_PipeMaterials2(i).Name Then
-                    GetShortMaterialName = m_PipeMaterials2(i).ShortName
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
+                If m_Material = m_PipeMaterials(i).Name Then
+                    GetShortMaterialName = m_PipeMaterials(i).ShortName
                 End If
             Next
         End Get
@@ -355,9 +353,9 @@ Public Class clsPipeTable
     Public ReadOnly Property GetShortMaterialName(ByVal Material As String) As String
         Get
             GetShortMaterialName = ""
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-                If Material = m_PipeMaterials2(i).Name Then
-                    GetShortMaterialName = m_PipeMaterials2(i).ShortName
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
+                If Material = m_PipeMaterials(i).Name Then
+                    GetShortMaterialName = m_PipeMaterials(i).ShortName
                 End If
             Next
         End Get
@@ -425,12 +423,12 @@ Public Class clsPipeTable
             ' A material name that matches nothing falls back to the "CS" schedule list.
             Dim MaterialID As String = "CS"
             Dim PipeSchedule(0) As String
-            Dim CtrForState As Integer = 0
+            Dim ItemCount As Integer = 0
 
             'Find MaterialID Code
-            For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-                If m_Material = m_PipeMaterials2(i).Name Then
-                    MaterialID = m_PipeMaterials2(i).IDcode
+            For i = 0 To m_PipeMaterials.GetUpperBound(0)
+                If m_Material = m_PipeMaterials(i).Name Then
+                    MaterialID = m_PipeMaterials(i).IDcode
                     Exit For
                 End If
             Next
@@ -438,9 +436,9 @@ Public Class clsPipeTable
             'Get All Pipe Schedules
             For i = 0 To m_ScheduleLists.GetUpperBound(0)
                 If MaterialID = m_ScheduleLists(i).ListCode Then
-                    ReDim Preserve PipeSchedule(CtrForState)
-                    PipeSchedule(CtrForState) = m_ScheduleLists(i).Name
-                    CtrForState = CtrForState + 1
+                    ReDim Preserve PipeSchedule(ItemCount)
+                    PipeSchedule(ItemCount) = m_ScheduleLists(i).Name
+                    ItemCount = ItemCount + 1
                 End If
             Next
 
@@ -479,9 +477,9 @@ Public Class clsPipeTable
         Dim pSize As Integer = -1
 
         'Find MaterialID Code
-        For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-            If m_Material = m_PipeMaterials2(i).Name Then
-                MaterialID = m_PipeMaterials2(i).IDcode
+        For i = 0 To m_PipeMaterials.GetUpperBound(0)
+            If m_Material = m_PipeMaterials(i).Name Then
+                MaterialID = m_PipeMaterials(i).IDcode
                 Exit For
             End If
         Next
@@ -540,17 +538,16 @@ Public Class clsPipeTable
     ''' </summary>
     Private Function ValidScheduleArray() As String()
         Dim pNominal As Integer = -1
-        Dim CtrForState As Integer = 0
+        Dim ItemCount As Integer = 0
         Dim pSize As Integer
         Dim MaterialID As String = "CS"   'Defaults to carbon steel so OK
         Dim ColumnList(0) As String      'Data from table
         Dim ScheduleList(0) As String    'Needs to match data
-        ReDim Preserve ValidScheduleArray(0)
 
         'Find MaterialID Code
-        For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-            If m_Material = m_PipeMaterials2(i).Name Then
-                MaterialID = m_PipeMaterials2(i).IDcode
+        For i = 0 To m_PipeMaterials.GetUpperBound(0)
+            If m_Material = m_PipeMaterials(i).Name Then
+                MaterialID = m_PipeMaterials(i).IDcode
                 Exit For
             End If
         Next
@@ -572,22 +569,22 @@ Public Class clsPipeTable
         For i = 0 To m_SizeCodes.GetUpperBound(0)
             ' A positive entry means this column exists for the nominal row.
             If pNominal >= 0 AndAlso m_Table(i, pNominal) > 0 Then
-                ReDim Preserve ColumnList(CtrForState)
-                ColumnList(CtrForState) = m_SizeCodes(i)
-                CtrForState = CtrForState + 1
+                ReDim Preserve ColumnList(ItemCount)
+                ColumnList(ItemCount) = m_SizeCodes(i)
+                ItemCount = ItemCount + 1
             End If
         Next
 
         'Translate table sizes into pipe name (datafile)
-        CtrForState = 0
+        ItemCount = 0
         For i = 0 To m_ScheduleLists.GetUpperBound(0)
             If MaterialID = m_ScheduleLists(i).ListCode Then
                 For j = 0 To ColumnList.GetUpperBound(0)
                     ' Compared as numbers. A non-numeric size code makes CDbl throw.
                     If CDbl(ColumnList(j)) = m_ScheduleLists(i).SizeCode Then
-                        ReDim Preserve ScheduleList(CtrForState)
-                        ScheduleList(CtrForState) = m_ScheduleLists(i).Name
-                        CtrForState = CtrForState + 1
+                        ReDim Preserve ScheduleList(ItemCount)
+                        ScheduleList(ItemCount) = m_ScheduleLists(i).Name
+                        ItemCount = ItemCount + 1
                     End If
                 Next
             End If
@@ -603,20 +600,19 @@ Public Class clsPipeTable
     ''' </summary>
     Private Function ValidNominalArray() As String()
 
-        Dim CtrForState As Integer = 0
+        Dim ItemCount As Integer = 0
         Dim pSize As Integer
-        Dim pNominal As Integer = -1
+        Dim SizeIndex As Integer = -1
         Dim MaterialID As String = "CS"   'Defaults to carbon steel so OK
         ' Short: a fractional SizeCode is rounded on assignment, so 40.5 becomes 40 (ties go to
         ' even).
         Dim pSchedule As Short = -1
         Dim NominalList(0) As String    'Needs to match data
-        ReDim ValidNominalArray(0)
 
         'Find MaterialID Code
-        For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-            If m_Material = m_PipeMaterials2(i).Name Then
-                MaterialID = m_PipeMaterials2(i).IDcode
+        For i = 0 To m_PipeMaterials.GetUpperBound(0)
+            If m_Material = m_PipeMaterials(i).Name Then
+                MaterialID = m_PipeMaterials(i).IDcode
                 Exit For
             End If
         Next
@@ -637,19 +633,19 @@ Public Class clsPipeTable
         'Find the appropriate column (size) in your table
         For j = 0 To m_SizeCodes.GetUpperBound(0)
             If pSchedule = CDbl(m_SizeCodes(j)) Then
-                pNominal = j    'Column to look at
+                SizeIndex = j    'Column to look at
                 Exit For
             End If
         Next
 
         'Choose Valid Sizes from table
         For i = 0 To m_Table.GetUpperBound(1)
-            If pNominal >= 0 AndAlso m_Table(pNominal, i) > 0 Then
-                ReDim Preserve NominalList(CtrForState)
+            If SizeIndex >= 0 AndAlso m_Table(SizeIndex, i) > 0 Then
+                ReDim Preserve NominalList(ItemCount)
                 ' Converted with the same CStr formatting that FindPipeID compares against, so
                 ' these strings can be passed back as Nominal.
-                NominalList(CtrForState) = m_Table(pSize, i)    'In inches or mm
-                CtrForState = CtrForState + 1
+                NominalList(ItemCount) = m_Table(pSize, i)    'In inches or mm
+                ItemCount = ItemCount + 1
             End If
         Next
 
@@ -685,21 +681,21 @@ Public Class clsPipeTable
     ''' the fields keep their earlier values.
     ''' </summary>
     Private Sub GetPipeMaterialConstants()
-        For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-            If m_Material = m_PipeMaterials2(i).Name Then
-                m_A = m_PipeMaterials2(i).A
-                m_B = m_PipeMaterials2(i).B
-                m_C = m_PipeMaterials2(i).C
-                m_D = m_PipeMaterials2(i).D
-                m_TempMin = m_PipeMaterials2(i).MinT
-                m_TempMax = m_PipeMaterials2(i).MaxT
-                m_Modulus_A = m_PipeMaterials2(i).ModulusA
-                m_Modulus_B = m_PipeMaterials2(i).ModulusB
-                m_Modulus_C = m_PipeMaterials2(i).ModulusC
-                m_Modulus_D = m_PipeMaterials2(i).ModulusD
-                m_Modulus_E = m_PipeMaterials2(i).ModulusE
-                m_MaterialFileID = m_PipeMaterials2(i).FileID
-                m_Density = m_PipeMaterials2(i).Density
+        For i = 0 To m_PipeMaterials.GetUpperBound(0)
+            If m_Material = m_PipeMaterials(i).Name Then
+                m_A = m_PipeMaterials(i).A
+                m_B = m_PipeMaterials(i).B
+                m_C = m_PipeMaterials(i).C
+                m_D = m_PipeMaterials(i).D
+                m_TempMin = m_PipeMaterials(i).MinT
+                m_TempMax = m_PipeMaterials(i).MaxT
+                m_Modulus_A = m_PipeMaterials(i).ModulusA
+                m_Modulus_B = m_PipeMaterials(i).ModulusB
+                m_Modulus_C = m_PipeMaterials(i).ModulusC
+                m_Modulus_D = m_PipeMaterials(i).ModulusD
+                m_Modulus_E = m_PipeMaterials(i).ModulusE
+                m_MaterialFileID = m_PipeMaterials(i).FileID
+                m_Density = m_PipeMaterials(i).Density
                 Exit Sub
             End If
         Next
@@ -709,9 +705,9 @@ Public Class clsPipeTable
         Dim MaterialID As String = "CS" 'Defaults to carbon steel so OK
 
         'Find MaterialID Code
-        For i = 0 To m_PipeMaterials2.GetUpperBound(0)
-            If m_Material = m_PipeMaterials2(i).Name Then
-                MaterialID = m_PipeMaterials2(i).IDcode
+        For i = 0 To m_PipeMaterials.GetUpperBound(0)
+            If m_Material = m_PipeMaterials(i).Name Then
+                MaterialID = m_PipeMaterials(i).IDcode
                 Exit For
             End If
         Next

@@ -568,9 +568,6 @@ Public Class clsSteam
             J = SteamDB.Region3.Standard.Ji
             N = SteamDB.Region3.Standard.ni
 
-            p = m_P / Pc
-            T = m_T / Tc
-
             ' Here t_Phi is Tc/T and delta is rho/322, the density relative to the critical
             ' density. So m_rho from the backward equation above must be computed before this
             ' point.
@@ -796,7 +793,7 @@ Public Class clsSteam
                     ElseIf (T3 > T3wx) And (T3 <= T3rx) Then
                         R3SubRegions = "x"
                     End If
-                ElseIf (P > 22.064) And (P <= 22.11) Then
+                ElseIf (P > constPc) And (P <= 22.11) Then
                     T3uv = GetT3("uv")
                     T3ef = GetT3("ef")
                     T3wx = GetT3("wx")
@@ -1406,14 +1403,14 @@ Public Class clsSteam
 
     ''' <summary>
     ''' The ideal and residual sums share one loop, so both sets of tables must hold exactly 6
-    ''' entries from index 1. IoArray holds the ideal-part exponents from Jio.
+    ''' entries from index 1. JoArray holds the ideal-part exponents from Jio.
     ''' </summary>
     Private Sub CalculateRegion5()
         Dim Tst, Pst As Double
         Dim Tau, Pi As Double
         Dim Gamma_0, G0_TT As Double
         Dim G_rP, G_rPP, G_rTT, G_rPT As Double
-        Dim IoArray() As Integer
+        Dim JoArray() As Integer
         Dim ni0Array() As Double
         Dim IArray() As Integer
         Dim JArray() As Integer
@@ -1430,7 +1427,7 @@ Public Class clsSteam
         G_rPP = 0.0
         G_rTT = 0.0
         G_rPT = 0.0
-        IoArray = SteamDB.Region5.Jio
+        JoArray = SteamDB.Region5.Jio
         ni0Array = SteamDB.Region5.nio
         IArray = SteamDB.Region5.Ii
         JArray = SteamDB.Region5.Ji
@@ -1439,7 +1436,7 @@ Public Class clsSteam
         Dim Index_I As Integer
         Gamma_0 = 1 / Pi
         For Index_I = 1 To 6
-            G0_TT = G0_TT + ni0Array(Index_I) * IoArray(Index_I) * (IoArray(Index_I) - 1) * Tau ^ (IoArray(Index_I) - 2)
+            G0_TT = G0_TT + ni0Array(Index_I) * JoArray(Index_I) * (JoArray(Index_I) - 1) * Tau ^ (JoArray(Index_I) - 2)
             G_rP = G_rP + niArray(Index_I) * IArray(Index_I) * Pi ^ (IArray(Index_I) - 1) * Tau ^ JArray(Index_I)
             G_rPP = G_rPP + niArray(Index_I) * IArray(Index_I) * (IArray(Index_I) - 1) * Pi ^ (IArray(Index_I) - 2) * Tau ^ JArray(Index_I)
             G_rTT = G_rTT + niArray(Index_I) * Pi ^ (IArray(Index_I)) * JArray(Index_I) * (JArray(Index_I) - 1) * Tau ^ (JArray(Index_I) - 2)

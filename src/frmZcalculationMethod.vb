@@ -11,9 +11,9 @@ Public Class frmZcalculationMethod
         InitializeComponent()
 
         ' NewCalc does not run at start, so the first calculation starts on the saved default too.
-        Dim c As Z_CalcMethod = My.Settings.ZcalcType
-        lblZdefault.Text = c.ToString
-        If c >= 0 And c < Methods.Length Then Methods()(c).Checked = True
+        Dim SavedMethod As Z_CalcMethod = My.Settings.ZcalcType
+        lblZdefault.Text = SavedMethod.ToString
+        If SavedMethod >= 0 And SavedMethod < Methods.Length Then Methods()(SavedMethod).Checked = True
 
     End Sub
 
