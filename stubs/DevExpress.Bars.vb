@@ -39,6 +39,14 @@ Namespace DevExpress.Utils.Animation
     End Class
 End Namespace
 
+Namespace DevExpress.Utils.Menu
+    Public Class OptionsMultiColumn
+        Public Property ColumnCount As Integer
+        Public Property MaxItemWidth As Integer
+        Public Property UseMaxItemWidth As DefaultBoolean
+    End Class
+End Namespace
+
 Namespace DevExpress.Skins
     Public Class SkinContainerCollection
     End Class
@@ -363,10 +371,9 @@ Namespace DevExpress.XtraBars.Ribbon
         Private Sub ShowPages()
             m_Header.Items.Clear()
             For Each Page As RibbonPage In Pages
-                Dim pg As RibbonPage = Page
                 Page.Ribbon = Me
                 Dim Header As New ToolStripButton(Page.Text) With {.Checked = (Page Is SelectedPage)}
-                AddHandler Header.Click, Sub() BeginInvoke(New MethodInvoker(Sub() SelectedPage = pg))
+                AddHandler Header.Click, Sub() BeginInvoke(New MethodInvoker(Sub() SelectedPage = Page))
                 m_Header.Items.Add(Header)
             Next
 
@@ -375,10 +382,9 @@ Namespace DevExpress.XtraBars.Ribbon
             For Each Group As RibbonPageGroup In SelectedPage.Groups
                 If m_Bar.Items.Count > 0 Then m_Bar.Items.Add(New ToolStripSeparator)
                 For Each Item As XtraBars.BarItem In Group.ItemLinks
-                    Dim it As XtraBars.BarItem = Item
                     Dim Button As New ToolStripButton(Item.Caption, If(Item.LargeGlyph, Item.Glyph)) With {
                         .Enabled = Item.Enabled, .ToolTipText = Item.Hint, .TextImageRelation = TextImageRelation.ImageAboveText}
-                    AddHandler Button.Click, Sub() BeginInvoke(New MethodInvoker(AddressOf it.PerformClick))
+                    AddHandler Button.Click, Sub() BeginInvoke(New MethodInvoker(AddressOf Item.PerformClick))
                     Item.Link = Button
                     m_Bar.Items.Add(Button)
                 Next
@@ -428,12 +434,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Public ReadOnly Property Groups As New List(Of GalleryItemGroup)
     End Class
 
-    Public Class GalleryOptionsMultiColumn
-        Public Property ColumnCount As Integer
-        Public Property MaxItemWidth As Integer
-        Public Property UseMaxItemWidth As DefaultBoolean
-    End Class
-
     ''' <summary>
     ''' Holds the skin groups and shows their visible items as a plain list. Picking one sets the
     ''' skin name; the list then closes and CloseUp is raised. Nothing is repainted.
@@ -470,7 +470,7 @@ Namespace DevExpress.XtraBars.Ribbon
         End Sub
 
         Public ReadOnly Property Gallery As New InDropDownGallery
-        Public ReadOnly Property OptionsMultiColumn As New GalleryOptionsMultiColumn
+        Public ReadOnly Property OptionsMultiColumn As New DevExpress.Utils.Menu.OptionsMultiColumn
         Public Property Name As String
         Public Property Ribbon As RibbonControl
 
@@ -489,7 +489,6 @@ Namespace DevExpress.XtraBars.Ribbon.Gallery
         [Default]
         None
         Vertical
-        Both
     End Enum
 End Namespace
 

@@ -6,7 +6,7 @@ Public Class FormsTests
     <Fact>
     Public Sub OtherDPsGiveTheirFlowsAndAWarningLine()
         OnUi(Sub()
-                 WaterSetA()
+                 WaterJob()
                  Dim f = Main()
                  Dim d = Global.RenteRen.My.MyProject.Forms.frmOtherDP
                  d.Show()
@@ -27,7 +27,7 @@ Public Class FormsTests
     <Fact>
     Public Sub CustomMaterialThermalExpansionReachesTheCalculation()
         OnUi(Sub()
-                 WaterSetA()
+                 WaterJob()
                  Dim f = Main()
                  Pick(f.cboPipeMaterial, "Other")
                  Pick(f.cboPipeSchedule, "40S")

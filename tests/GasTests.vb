@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 6: the live gas calculation (set B) and the compressibility (Z) method. Estimates: air
+''' The live gas calculation (air through a 0.63 classical venturi) and the compressibility (Z) method. Estimates: air
 ''' ideal gas with the real Z (0.9975 at 114.73 psia and 70 °F, 0.9996 at 14.73 psia and 60 °F);
 ''' venturi hw = (m·√(1-β⁴)/(C·Y·A))² / (2·gc·ρ·5.2023 lbf/ft² per inH2O), C 0.995, Y 0.998.
 ''' </summary>
@@ -7,8 +7,8 @@ Public Class GasTests
 
     Private Const RhoAir As Double = 0.58609, RhoAirStd As Double = 0.076534
 
-    ''' <summary>Set B: air through a 0.63 classical venturi, 6 inch schedule 40, 100 psig, 70 °F.</summary>
-    Private Shared Sub AirSetB(ByVal unit As String, ByVal base As String, ByVal flow() As String)
+    ''' <summary>The air job: air through a 0.63 classical venturi, 6 inch schedule 40, 100 psig, 70 °F.</summary>
+    Private Shared Sub AirJob(ByVal unit As String, ByVal base As String, ByVal flow() As String)
         NewJob()
         Fluid("Gas", "Air")
         Meter("Venturi", "Classical (SSL)", "0.63 (SSL-3)")
@@ -31,7 +31,7 @@ Public Class GasTests
     Public Sub AirThroughClassicalVenturiInStandardCubicFeet()
         OnUi(Sub()
                  Dim f = Main()
-                 AirSetB("CFM", "Standard", {"1500", "3000", "4000"})
+                 AirJob("CFM", "Standard", {"1500", "3000", "4000"})
                  Assert.Equal(6, Results.FlowEquation)
                  Near(VenturiDP(1500 / 60 * RhoAirStd, RhoAir), Value(f.txtDPmin), 0.02)
                  Near(VenturiDP(3000 / 60 * RhoAirStd, RhoAir), Value(f.txtDPnorm), 0.02)
@@ -111,7 +111,7 @@ Public Class GasTests
     Public Sub FlowUnitsAndCustomGasPickTheEquation(ByVal unit As String, ByVal base As String, ByVal flow As Double, ByVal libraryEq As Integer, ByVal input As String, ByVal customEq As Integer)
         OnUi(Sub()
                  Dim f = Main()
-                 AirSetB(unit, base, {CStr(flow), CStr(flow), CStr(flow)})
+                 AirJob(unit, base, {CStr(flow), CStr(flow), CStr(flow)})
                  Assert.Equal(libraryEq, Results.FlowEquation)
                  Dim m As Double = If(base = "", flow / 3600, flow / 60 * If(base = "Actual", RhoAir, RhoAirStd))
                  Near(VenturiDP(m, RhoAir), Value(f.txtDPnorm), 0.02)
@@ -138,7 +138,7 @@ Public Class GasTests
     Public Sub ChokedGasFlowIsWarnedNotZeroed()
         OnUi(Sub()
                  Dim f = Main()
-                 AirSetB("CFM", "Standard", {"3000", "60000", "150000"})
+                 AirJob("CFM", "Standard", {"3000", "60000", "150000"})
                  Assert.False(Results(Condition.Min).Error1A Or Results(Condition.Min).Error1B)
                  Assert.True(Results(Condition.Norm).Error1B)
                  Assert.True(Results(Condition.Max).Error1A)
@@ -159,7 +159,7 @@ Public Class GasTests
     Public Sub OtherDPFlowsOfAGasDoNotHangOnTheDPUnits(ByVal type As String, ByVal series As String, ByVal size As String)
         OnUi(Sub()
                  Dim f = Main()
-                 AirSetB("lb/hr", "", {"14000", "14000", "14000"})
+                 AirJob("lb/hr", "", {"14000", "14000", "14000"})
                  Meter(type, series, size)
                  Dim d = Global.RenteRen.My.MyProject.Forms.frmOtherDP
                  d.Show()
@@ -181,7 +181,7 @@ Public Class GasTests
     <Fact>
     Public Sub CoinThroatAreaIsTheOpenSegmentOfThePipe()
         OnUi(Sub()
-                 AirSetB("lb/hr", "", {"14000", "14000", "14000"})
+                 AirJob("lb/hr", "", {"14000", "14000", "14000"})
                  Meter("Coin Segmented Wedge", "Standard", "Coin-3 (R=0.4)")
                  Tick()
                  Dim open As Double = Results(Condition.Norm).Betaf ^ 2 * New LE_Calc_Ain(Condition.Norm).Ain

@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' Live liquid calculation (J2-J7): water set A, every meter type, calibrated Kp, custom fluid
+''' Live liquid calculation: the water job, every meter type, calibrated Kp, custom fluid
 ''' properties, base conditions and units, and the warning branches. Expected values are physics
 ''' estimates: 200 US gpm of water in a 4.026 in bore runs at 5.04 ft/s, so its dynamic pressure
 ''' rho*v^2/2 is 0.171 psi = 4.74 inH2O, and any meter's DP is that divided by Kp^2.
@@ -11,14 +11,14 @@ Public Class LiquidTests
     Private Const PipeDynamicDP As Double = 4.74
 
     ''' <summary>
-    ''' Set A with the default units and base, whatever an earlier test left.
+    ''' The water job in the default units and base, whatever an earlier test left.
     ''' </summary>
-    Private Shared Function SetA() As frmMain
+    Private Shared Function WaterJobInDefaultUnits() As frmMain
         Dim f = Main()
         f.cboBaseUnitSelection.SelectedIndex = 0
         Pick(f.cboUnitsDP, "inH2O") : Pick(f.cboUnitsPressure, "psi") : Pick(f.cboUnitsTemperature, "°F")
         Pick(f.cboUnitsDensity, "lbm/ft3") : Pick(f.cboUnitsViscosity, "cP")
-        WaterSetA()
+        WaterJob()
         Return f
     End Function
 
@@ -41,7 +41,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub WaterThroughClassicalVenturiGivesDPAndReynolds()
         OnUi(Sub()
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  ' Kp = 0.995 * 0.49^2 / sqrt(1 - 0.49^4) = 0.246; Re = rho*v*D/mu = 70,000 per 100 gpm.
                  For Each unit In {"gpm", "lb/hr"}
                      If unit = "lb/hr" Then Flow(unit, "50000", "100000", "150000") ' 100 gpm of water is 50,030 lb/hr
@@ -69,10 +69,10 @@ Public Class LiquidTests
     <InlineData("Gemini", "Gemini", "-6", "Carbon Steel", "0.5", "24", 0.6)>
     Public Sub EveryMeterTypeGivesTheDPOfItsKp(type As String, series As String, size As String, material As String, firstSize As String, lastSize As String, beta As Double)
         OnUi(Sub()
-                 ' Switched from set A's classical venturi, as a user changes the model. Beta from the
+                 ' Switched from the water job's classical venturi, as a user changes the meter. Beta from the
                  ' list text: V-n is sqrt(n/100); a wedge of height ratio R leaves the circular
                  ' segment of that height open, e.g. R = 0.4 gives beta 0.611.
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  Meter(type, series, size)
                  Pick(f.cboPipeMaterial, material)
                  If f.cboPrimaryMaterial.SelectedIndex < 0 Then Pick(f.cboPrimaryMaterial, f.cboPrimaryMaterial.Items(0).ToString())
@@ -95,7 +95,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub CalibratedKpSetsTheDP()
         OnUi(Sub()
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  Assert.True(f.chkCalibratedCalc.Visible)
                  Assert.True(f.txtK.ReadOnly)
                  f.chkCalibratedCalc.Checked = True
@@ -118,7 +118,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub CustomDensityOrSGReplacesTheLibraryValueAndPicksTheEquation()
         OnUi(Sub()
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  f.chkCustomFluid.Checked = True
                  Tick()
                  Assert.True(f.rdoDensity.Checked)
@@ -153,7 +153,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub BaseConditionsAndUnitsGiveTheSameState()
         OnUi(Sub()
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  Try
                      Dim dp = Value(f.txtDPnorm)
                      For Each b In {"Standard|Base (SI)|14.73|60", "Normal|Base (Metric)|101.325|4", "Standard|Base (SI)|14.73|60"}
@@ -185,7 +185,7 @@ Public Class LiquidTests
                      Pick(f.cboUnitsDP, "kPa")
                      Near(dp / 4.0146, Value(f.txtDPnorm), 0.002)
                  Finally
-                     SetA()
+                     WaterJobInDefaultUnits()
                  End Try
              End Sub)
     End Sub
@@ -193,7 +193,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub EmptyFlowTooMuchFlowAndFrozenOrBoilingWaterAreReported()
         OnUi(Sub()
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  Fill("", f.txtFlowMin)
                  Assert.Equal(0, Value(f.txtDPmin))
                  Near(78, Value(f.txtDPnorm), 0.01)
@@ -219,7 +219,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub ATickThatFailsLeavesTheCalculationRunning()
         OnUi(Sub()
-                 Dim f = SetA()
+                 Dim f = WaterJobInDefaultUnits()
                  f.txtFlowNorm.Text = "1" & New String("0"c, 40)
                  Assert.ThrowsAny(Of Exception)(Sub() Invoke(f, "TimerRoutine"))
                  f.txtFlowNorm.Text = "100"
@@ -231,7 +231,7 @@ Public Class LiquidTests
     <Fact>
     Public Sub VenturiModelBetaWithoutTheBetaTableIsZero()
         OnUi(Sub()
-                 SetA()
+                 WaterJobInDefaultUnits()
                  Dim table = DB.BetaTable
                  Try
                      DB.BetaTable = Nothing

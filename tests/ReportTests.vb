@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The PDF report: View, Save, Import and Compare (J11-J14). Each job runs with the licence
+''' The PDF report: View, Save, Import and Compare. Each job runs with the licence
 ''' accepted, a fresh reports folder and a timer that closes every message box and keeps its text.
 ''' The file dialogs are skipped: the tests start with what their OK sets.
 ''' </summary>
@@ -88,7 +88,7 @@ Public Class ReportTests
         Dim f = Main()
         f.OtherMaterialPipe.txtDescription.Text = "" : f.OtherMaterialPipe.txtThermalExpansion.Text = ""
         Select Case kind
-            Case "water" : WaterSetA()
+            Case "water" : WaterJob()
             Case "gas"
                 NewJob()
                 Fluid("Gas", "Air")
@@ -103,17 +103,17 @@ Public Class ReportTests
                 Dim o = Global.RenteRen.My.MyProject.Forms.frmOtherDP
                 o.txtDP1.Text = "10" : o.txtDP2.Text = "20" : o.txtDP3.Text = "40" : o.rdoMax.Checked = True : o.chkDisplayInPDF.Checked = True
             Case "customSG"
-                WaterSetA()
+                WaterJob()
                 f.chkCustomFluid.Checked = True : f.rdoSG.Checked = True
                 Tick(1)
                 f.txtSpgMin.Text = "1.05" : f.txtSpgNorm.Text = "1.05" : f.txtSpgMax.Text = "1.05"
             Case "cal"
-                WaterSetA()
+                WaterJob()
                 f.chkCalibratedCalc.Checked = True
                 Tick(1)
                 f.txtK.Text = "0.7"
             Case "otherDP"
-                WaterSetA()
+                WaterJob()
                 f.chkOtherDPcalc.Checked = True
             Case "pitot"
                 NewJob()

@@ -49,10 +49,10 @@ Friend Module Scenarios
     End Sub
 
     ''' <summary>
-    ''' Set A: water through a classical venturi, 0.49, 4 inch schedule 40 carbon steel, 100 psig,
+    ''' The water job: water through a classical venturi, 0.49, 4 inch schedule 40 carbon steel, 100 psig,
     ''' 60 °F, 100 / 200 / 300 US gpm.
     ''' </summary>
-    Public Sub WaterSetA()
+    Public Sub WaterJob()
         NewJob()
         Fluid("Liquid", "Water")
         Meter("Venturi", "Classical (SSL)", "0.49 (SSL-2)")

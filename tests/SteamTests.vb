@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 7: the live steam calculation (set C) and clsSteam. Estimates: steam tables (164.73 psia:
+''' The live steam calculation and clsSteam. Estimates: steam tables (164.73 psia:
 ''' Tsat 365.9 °F, vg 2.759 ft³/lb; 500 °F: v 3.338 ft³/lb) and the ISA 1932 nozzle,
 ''' C = 0.99 - 0.2262·β^4.1, Y 0.995.
 ''' </summary>
@@ -10,8 +10,8 @@ Public Class SteamTests
         Return (lbPerHr / 3600 * Math.Sqrt(1 - 0.63 ^ 4) / (c * 0.995 * a)) ^ 2 / (2 * 32.174 * 5.2023 * rho)
     End Function
 
-    ''' <summary>Set C's meter and pipe, mass flow 5000 / 10000 / 12000 lb/hr.</summary>
-    Private Shared Sub SteamSetC(ByVal type As String, ByVal side As String, ByVal p As String, ByVal t As String)
+    ''' <summary>A steam job: 0.63 nozzle in 4 inch schedule 40 pipe, mass flow 5000 / 10000 / 12000 lb/hr.</summary>
+    Private Shared Sub SteamJob(ByVal type As String, ByVal side As String, ByVal p As String, ByVal t As String)
         NewJob()
         Fluid("Steam", type)
         If side <> "" Then Pick(Main().cboFluidName, side)
@@ -55,7 +55,7 @@ Public Class SteamTests
     Public Sub SteamTakesTheTypedSide(ByVal type As String, ByVal side As String, ByVal p As String, ByVal t As String, ByVal psig As Double, ByVal rho As Double)
         OnUi(Sub()
                  Dim f = Main()
-                 SteamSetC(type, side, p, t)
+                 SteamJob(type, side, p, t)
                  Assert.Equal(p = "", f.txtPressureNorm.ReadOnly)
                  Assert.False(f.txtTemperatureNorm.ReadOnly)
                  Assert.InRange(Value(f.txtPressureNorm), psig - 0.3, psig + 0.3)
@@ -68,7 +68,7 @@ Public Class SteamTests
     Public Sub SaturatedByTemperatureTakesOffTheMetricBaseInPsi()
         OnUi(Sub()
                  Dim f = Main()
-                 SteamSetC("Saturated Steam", "Temperature", "", "366")
+                 SteamJob("Saturated Steam", "Temperature", "", "366")
                  f.cboBaseUnitSelection.SelectedIndex = 1
                  Tick()
                  ' 165.03 psia less 101.325 kPa (14.696 psi).

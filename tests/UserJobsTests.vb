@@ -6,7 +6,7 @@ Public Class UserJobsTests
     <Fact>
     Public Sub NewClearsTheJobAndKeepsMeterMediumAndUnits()
         OnUi(Sub()
-                 WaterSetA()
+                 WaterJob()
                  Dim f = Main()
                  f.txtTag.Text = "FT-101"
                  Pick(f.cboUnitsDP, "kPa")
